@@ -1,0 +1,57 @@
+''' <summary>
+''' Panel that paints a solid one-pixel border in BorderColor around its display rectangle on
+''' every paint.
+''' </summary>
+Public Class PanelFX
+    Inherits System.Windows.Forms.Panel
+
+    ''' <summary>
+    ''' Border colour, black until BorderColor is set.
+    ''' </summary>
+    Private myBDC As Color = Color.Black
+    Private myBC As Color = Color.White
+
+    Public Property BackgroundColor() As System.Drawing.Color
+
+
+        Set(ByVal value As Color)
+        End Set
+        Get
+
+        End Get
+    End Property
+
+    Public Overrides Property BackColor() As System.Drawing.Color
+        Get
+            Return MyBase.BackColor
+        End Get
+        Set(ByVal value As Color)
+            ' The colour is kept in myBC so that OnPaint can reapply it after drawing the
+            ' border.
+            myBC = value
+            MyBase.BackColor = value
+        End Set
+    End Property
+
+    Public Property BorderColor() As System.Drawing.Color
+        Get
+            Return myBDC
+        End Get
+        Set(ByVal value As System.Drawing.Color)
+            myBDC = value
+            ' Draws at once on a new Graphics so the change shows before the next paint;
+            ' OnPaint redraws the border from myBDC after that.
+            ControlPaint.DrawBorder(Me.CreateGraphics, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
+
+        End Set
+    End Property
+
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim g As Graphics = e.Graphics
+        ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
+        Me.BackColor = myBC
+
+    End Sub
+
+
+End Class
