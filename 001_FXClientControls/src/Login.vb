@@ -17,7 +17,7 @@ Imports System.Threading
 ''' </summary>
 Public Class NewOrderEventArgs
 	Inherits EventArgs
-	Public NewOrder As Order
+	Public NewOrder As garletra.trade.Order
 End Class
 
 #End Region
@@ -74,6 +74,34 @@ Public Class OrderExpiryChangeEventArgs
 	Inherits EventArgs
 	Public OrderID As Integer
 	Public NewExpriy As DateTime
+End Class
+
+#End Region
+
+#Region " TradeClickEventArgs Class"
+
+Public Class TradeClickEventArgs
+	Inherits EventArgs
+	Public Size As Integer
+	Public CCY As Integer
+	Public AtPips As Integer
+	Public Sub New(ByVal size As Integer, ByVal ccy As Integer, ByVal atPips As Integer)
+		Me.Size = size
+		Me.CCY = ccy
+		Me.AtPips = atPips
+	End Sub
+End Class
+
+#End Region
+
+#Region " TradeSizeChangeEventArgs Class"
+
+Public Class TradeSizeChangeEventArgs
+	Inherits EventArgs
+	Public SizeIndex As Integer
+	Public Sub New(ByVal sizeIndex As Integer)
+		Me.SizeIndex = sizeIndex
+	End Sub
 End Class
 
 #End Region

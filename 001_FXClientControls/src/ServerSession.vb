@@ -229,7 +229,7 @@ Public Class ServerSession
                 lReq.AppVersion = appVersion.ToString
                 lReq.Password = pass
                 lReq.UserID = user
-                myLoginReply = myLoginService.Authenticate(lReq)
+                myLoginReply = myLoginService.Login(lReq)
                 If Not myLoginReply Is Nothing Then
                     If myLoginReply.LoginOK Then
                         myTradeEngineType = myLoginReply.UserLocation.ToString

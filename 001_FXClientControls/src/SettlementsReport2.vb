@@ -26,7 +26,7 @@ Public Class SettlementsReport2
 
     Public Sub LoadData(ByVal baseEngine As TradeClientEngine)
         myEngine = baseEngine
-        itms = myEngine.Session(5000).GetSettlementsReportItems(myEngine.Session.Account.AccountID)
+        itms = myEngine.Session.TradeServiceProxy(5000).GetSettlementsReportItems(myEngine.Session.Account.AccountID)
         RefreshReport(itms)
     End Sub
 

@@ -227,7 +227,7 @@ Partial Public Class TradeClientConsole_base
             End If
             sTwo = InputBox("Repeat New Password", "Change Password Verification")
             If PasswordAttempt = sTwo Then
-                Success = myEngine_Base.Session.Item(RequestedTradeServiceType.Trade).UpdateAccount(myEngine_Base.Session.Account.AccountID, PasswordAttempt, "")
+                Success = myEngine_Base.Session.TradeServiceProxy(5000).UpdateAccount(myEngine_Base.Session.Account.AccountID, PasswordAttempt, "")
             Else
                 MsgBox("Unable to verify New Password", MsgBoxStyle.OkOnly, "Change Password Failed")
             End If
@@ -458,7 +458,7 @@ Partial Public Class TradeClientConsole_base
 
             Dim TS As FXClientControls.garletra.trade.TradeService
             Dim TH As FXClientControls.garletra.trade.TradeHistoryPoint()
-            TS = myEngine_Base.Session.Item(RequestedTradeServiceType.Trade)
+            TS = myEngine_Base.Session.TradeServiceProxy(5000)
             TH = TS.GetTradeHistory(myEngine_Base.Session.Account.AccountID)
             Dim myAxis As C1.Win.C1Chart.Axis
             Dim mySeries As C1.Win.C1Chart.ChartDataSeries

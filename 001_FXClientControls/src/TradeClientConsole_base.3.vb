@@ -3,7 +3,6 @@ Option Explicit On
 Imports C1.Win.C1FlexGrid
 Imports FXClientControls.garletra
 Imports FXClientControls.garletra.trade
-Imports nspring = NSpring.Logging
 
 Partial Public Class TradeClientConsole_base
     Inherits System.Windows.Forms.Form
@@ -357,7 +356,7 @@ Partial Public Class TradeClientConsole_base
                 Try
                     ' The row's Order object is read from the cOrderObject column; the log line
                     ' also records the current buy/sell pips for that currency.
-                    xTrade = CType(OrderGrid.GetData(OrderGrid.Row, "cOrderObject"), fxClientControls.garletra.trade.Order)
+                    xTrade = CType(OrderGrid.GetData(OrderGrid.Row, "cOrderObject"), Order)
                     Main.myLog.Log("order Exit Clicked @" & OrderProfitLogStr(xTrade) & " - " & myEngine_Base.FXQuotes.BuyPips(xTrade.CCY).ToString & "/" & myEngine_Base.FXQuotes.SellPips(xTrade.CCY).ToString)
                     ' A close is refused while the order's quote is marked invalid; the Finally
                     ' still restores the cursor on this early exit.
@@ -380,7 +379,7 @@ Partial Public Class TradeClientConsole_base
                     ' The close request is queued through BeginInvoke with the order ID and
                     ' current pips, so it runs after this click handler returns rather than inside
                     ' it.
-                    BeginInvoke(New OrderExitChangedDelegate(AddressOf myEngine_Base.RequestTradeClose), args)
+                    BeginInvoke(myEngine_Base.RequestTradeClose, args)
                 Catch ex As Exception
                     Debug.WriteLine(ex.ToString)
                     myEngine_Base.LogException(ex, "No comment")

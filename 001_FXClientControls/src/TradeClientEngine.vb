@@ -190,7 +190,7 @@ Public Class TradeClientEngine
   ''' place.
   ''' </summary>
   Private Sub RefreshServerMessages()
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim starttime As DateTime
 
     Try
@@ -222,7 +222,7 @@ Public Class TradeClientEngine
   ''' cancellations raise OnDisconnect.
   ''' </summary>
   Private Sub RefreshClosedOrders()
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim starttime As DateTime
     Try
       DebugThreadID("RefreshClosedOrders")
@@ -253,7 +253,7 @@ Public Class TradeClientEngine
   ''' quote, and the poller has already synced those quotes this cycle.
   ''' </summary>
   Private Sub RefreshOpenOrders()
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim starttime As DateTime
 
     Try
@@ -289,7 +289,7 @@ Public Class TradeClientEngine
   ''' calling thread.
   ''' </summary>
   Public Sub FundAccount(ByVal amount As Integer)
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       ws.FundAccount(Session.Account.AccountID, amount)
     Catch ex As Exception
@@ -303,7 +303,7 @@ Public Class TradeClientEngine
   ''' DisconnectHandler.
   ''' </summary>
   Private Sub ChangeOrderExpiry(ByVal orderID As Integer, ByVal newExpiry As Date)
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.SetExpire(Session.Account.AccountID, orderID, newExpiry)
       Dim currentOrder As Order = myCurrentOpenOrders.Item(orderID)
@@ -329,7 +329,7 @@ Public Class TradeClientEngine
   ''' </summary>
   Private Sub ChangeOrderExit(ByVal orderID As Integer, ByVal minExit As Integer, ByVal maxExit As Integer)
     DebugThreadID("SetOrderExit")
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.SetExit(mySession.Account.AccountID, orderID, minExit, maxExit)
       Dim currentOrder As Order = myCurrentOpenOrders.Item(orderID)
@@ -355,7 +355,7 @@ Public Class TradeClientEngine
   ''' </summary>
   Public Function ServerIsAlive() As Boolean
     Dim ret As Boolean = False
-    Dim ws As TradeService = Session.ArrangeWebService(myServerStatusPollerSleep)
+    Dim ws As TradeService = Session.TradeServiceProxy(myServerStatusPollerSleep)
     Try
       ret = ws.Hello
     Catch ex As Exception
@@ -373,7 +373,7 @@ Public Class TradeClientEngine
   ''' logged.
   ''' </summary>
   Private Sub TradeNewOrder(ByVal [type] As FXOrderType, ByVal size As Integer, ByVal ccy As Integer, ByVal atPips As Integer)
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.NewOrder(Session.Account.AccountID, [type], size, ccy, atPips)
       myLog.Log("New order " & result.OrderID & " confirmed from server for " & result.CCYText & "@" & result.OpenPips.ToString & " Code: " & result.Status.ToString & "/" & result.CloseReason.ToString)
@@ -393,7 +393,7 @@ Public Class TradeClientEngine
   ''' is caught, so other errors reach the caller.
   ''' </summary>
   Private Sub xCloseOrder(ByVal orderID As Integer, ByVal closePips As Integer)
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.CloseOrder(Session.Account.AccountID, orderID, closePips)
       Dim e As New NewOrderEventArgs
@@ -409,7 +409,7 @@ Public Class TradeClientEngine
   ''' is caught, and it raises OnDisconnect.
   ''' </summary>
   Private Sub CloseTrade(ByVal orderID As Integer, ByVal closePips As Integer)
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim result As CloseTradeResultInfo
 
     Try
@@ -446,7 +446,7 @@ Public Class TradeClientEngine
   Private Sub ServerPoller()
     Dim tradeID As Integer
     ' One proxy with a 5000 ms timeout is reused for every GetStatus call on this thread.
-    Dim ws As TradeService = Session.ArrangeWebService(5000)
+    Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim errCounter As Integer
     Dim lastupdate As Date = DateTime.Now
 

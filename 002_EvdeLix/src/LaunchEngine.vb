@@ -73,7 +73,7 @@ Public Class LaunchEngine
                     If Not filesToUpdate(fx).DownloadedOK Then
                         myLaunchConfig.Phase = UpdatePhase.UpdateFailed
                         RaiseEvent OnDownloadFailed(Me, New EventArgs)
-                        Exit For
+                        Exit Sub
                     End If
                 Next
                 RaiseEvent OnDownloadComplete(Me, New EventArgs)
@@ -228,8 +228,13 @@ Public Class LauncherConfig
         If Not Directory.Exists(DownloadDir) Then
             Directory.CreateDirectory(DownloadDir)
         End If
+        Dim ar As New AppSettingsReader
         Try
-            Dim ar As New AppSettingsReader
+            UpdateServiceUrl = CStr(ar.GetValue("Updater.url", GetType(String)))
+        Catch ex As Exception
+            Debug.WriteLine(ex.ToString)
+        End Try
+        Try
             AppExeName = CStr(ar.GetValue("Client.exe", GetType(String)))
             AppFullPath = AppPath & "\" & AppExeName
             CurrentVersion = MyLib.GetAssemblyVersion(AppFullPath).ToString

@@ -69,18 +69,18 @@ Public Class Login
     ' Perform the form's start-up procedures
     Private Sub PrepForm()
         ' Handle saved password
-        If myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.LoadSavedPass) = "YES" Then
+        If myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.StorePassword) = "YES" Then
             chkRememberPassword.Checked = True
-            txtPassword.Text = myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.SavedPass)
+            txtPassword.Text = myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.Password)
         Else
             chkRememberPassword.Checked = False
             txtPassword.Text = ""
         End If
 
         ' Handle saved username
-        If myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.LoadSavedUser) = "YES" Then
+        If myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.StoreUserID) = "YES" Then
             chkRememberLogin.Checked = True
-            txtUsername.Text = myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.SavedUser)
+            txtUsername.Text = myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.UserID)
             ' With the account number already filled in, focus goes to the password box so the
             ' user only has to type that.
             txtPassword.Focus()
@@ -106,7 +106,7 @@ Public Class Login
                                                                     System.Windows.Forms.Application.ProductVersion)
 
         Select Case lr
-            Case PlatformLoginResult.SameVersion
+            Case PlatformLoginResult.TradeEngineFound
                 myEngine.Session.LoginToTradeEngine(False)
                 Select Case myEngine.Session.ClientSession.LoginStatus
                     ' An OK engine status leaves the form open; only other statuses close it.
@@ -141,7 +141,7 @@ Public Class Login
                                                                     System.Windows.Forms.Application.ProductVersion)
 
             Select Case lr
-                Case PlatformLoginResult.SameVersion
+                Case PlatformLoginResult.TradeEngineFound
                     myEngine.Session.LoginToTradeEngine(False)
                     Select Case myEngine.Session.ClientSession.LoginStatus
                         Case FXClientControls.garletra.trade.LoginResult.OK
@@ -150,7 +150,7 @@ Public Class Login
                             ' Login failed
                             Me.Close()
                     End Select
-                Case PlatformLoginResult.Timeout
+                Case PlatformLoginResult.AuthServerNotFound
 
                     ' No closes the form; Yes retries only if the login service can be located
                     ' again.

@@ -59,7 +59,7 @@ Module Main
             ' back from the shared engine.
             Application.Run(New Login(myEngine))
             If myEngine.Session.ClientSession IsNot Nothing Then
-                If myEngine.Session.ClientSession.LoginStatus = LoginResult.Matched Then
+                If myEngine.Session.ClientSession.LoginStatus = LoginResult.OK Then
                     If myEngine.Session.Account.AccountID > 0 Then
                         ' A second message loop on the same thread, started only after the login
                         ' loop has ended.
@@ -117,9 +117,9 @@ Module Main
         Dim dr As DialogResult
 
         Select Case serverMsg.Buttons
-            Case MessageButtons.OK
+            Case MessageButtons.OKCancel
                 dr = MessageBox.Show(serverMsg.MessageText, serverMsg.MessageTitle, MessageBoxButtons.OKCancel)
-            Case MessageButtons.None
+            Case MessageButtons.OKOnly
                 dr = MessageBox.Show(serverMsg.MessageText, serverMsg.MessageTitle, MessageBoxButtons.OK)
             Case MessageButtons.YesNo
                 dr = MessageBox.Show(serverMsg.MessageText, serverMsg.MessageTitle, MessageBoxButtons.YesNo)
@@ -128,11 +128,10 @@ Module Main
         End Select
 
         Select Case serverMsg.PostCommand
-            Case PostMessageCommand.CurrentTrade
-            Case PostMessageCommand.Exit
+            Case PostMessageCommand.ExitApp
                 ' Ends the whole process at once with exit code 0.
                 System.Environment.Exit(0)
-            Case PostMessageCommand.None
+            Case PostMessageCommand.[Continue]
             Case Else
         End Select
 

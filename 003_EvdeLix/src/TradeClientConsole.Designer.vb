@@ -418,7 +418,7 @@ Partial Class TradeClientConsole
     Me.CCYTrader1.SellFull_BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(92, Byte), Integer), CType(CType(20, Byte), Integer))
     Me.CCYTrader1.SellFull_ForeColor = System.Drawing.Color.Yellow
     Me.CCYTrader1.Size = New System.Drawing.Size(124, 165)
-    Me.CCYTrader1.SizeMode = FXClientControls.TradeSizeMode.Pips
+    Me.CCYTrader1.SizeMode = FXClientControls.TradeSizeMode.PipValue
     Me.CCYTrader1.SizeTitle = "Set Pip Price"
     Me.CCYTrader1.TabIndex = 13
     Me.CCYTrader1.Title = "EUR/USD"
@@ -459,7 +459,7 @@ Partial Class TradeClientConsole
     Me.CCYTrader2.SellFull_BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(92, Byte), Integer), CType(CType(20, Byte), Integer))
     Me.CCYTrader2.SellFull_ForeColor = System.Drawing.Color.Yellow
     Me.CCYTrader2.Size = New System.Drawing.Size(124, 164)
-    Me.CCYTrader2.SizeMode = FXClientControls.TradeSizeMode.Pips
+    Me.CCYTrader2.SizeMode = FXClientControls.TradeSizeMode.PipValue
     Me.CCYTrader2.SizeTitle = "Set Pip Price"
     Me.CCYTrader2.TabIndex = 14
     Me.CCYTrader2.Title = "GBP/USD"
@@ -500,7 +500,7 @@ Partial Class TradeClientConsole
     Me.CCYTrader3.SellFull_BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(92, Byte), Integer), CType(CType(20, Byte), Integer))
     Me.CCYTrader3.SellFull_ForeColor = System.Drawing.Color.Yellow
     Me.CCYTrader3.Size = New System.Drawing.Size(124, 165)
-    Me.CCYTrader3.SizeMode = FXClientControls.TradeSizeMode.Pips
+    Me.CCYTrader3.SizeMode = FXClientControls.TradeSizeMode.PipValue
     Me.CCYTrader3.SizeTitle = "Set Pip Price"
     Me.CCYTrader3.TabIndex = 15
     Me.CCYTrader3.Title = "USD/JPY"
@@ -541,7 +541,7 @@ Partial Class TradeClientConsole
     Me.CCYTrader4.SellFull_BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(92, Byte), Integer), CType(CType(20, Byte), Integer))
     Me.CCYTrader4.SellFull_ForeColor = System.Drawing.Color.Yellow
     Me.CCYTrader4.Size = New System.Drawing.Size(124, 163)
-    Me.CCYTrader4.SizeMode = FXClientControls.TradeSizeMode.Pips
+    Me.CCYTrader4.SizeMode = FXClientControls.TradeSizeMode.PipValue
     Me.CCYTrader4.SizeTitle = "Set Pip Price"
     Me.CCYTrader4.TabIndex = 16
     Me.CCYTrader4.Title = "EUR/JPY"

@@ -175,11 +175,11 @@ Partial Public Class TradeClientConsole
   Private Sub CCYBuyClickHandler(ByVal sender As Object, ByVal e As FXClientControls.TradeClickEventArgs)
     ' The panel supplies size, currency index and pip level; only the order direction differs
     ' between this handler and the sell handler.
-    TradeNewOrder(FXOrderType.Buy, e.Size, e.CCY, e.AtPips)
+    TradeNewOrder(FXOrderType.B, e.Size, e.CCY, e.AtPips)
   End Sub
 
   Private Sub CCYSellClickHandler(ByVal sender As Object, ByVal e As FXClientControls.TradeClickEventArgs)
-    TradeNewOrder(FXOrderType.Sell, e.Size, e.CCY, e.AtPips)
+    TradeNewOrder(FXOrderType.S, e.Size, e.CCY, e.AtPips)
   End Sub
 
 #End Region
@@ -871,7 +871,7 @@ Partial Public Class TradeClientConsole
           .SetCellStyle(newRowNo, .Cols("cResult").Index, Nothing)
         End If
         ' The Expired reason is shown as Expiry; every other reason shows its enum name.
-        If order.CloseReason = FXClientControls.garletra.trade.FXOrderCloseReason.Expired Then
+        If order.CloseReason = FXClientControls.garletra.trade.FXOrderCloseReason.Expire Then
           .SetData(newRowNo, "cReason", "Expiry")
         Else
           .SetData(newRowNo, "cReason", order.CloseReason.ToString)
@@ -1162,11 +1162,11 @@ Partial Public Class TradeClientConsole
       sb.Append("Your Order " & order.OrderID.ToString)
       sb.Append(" with a request for " & order.CCYText)
       Select Case order.CloseReason
-        Case FXOrderCloseReason.More_than_Max_Limit
+        Case FXOrderCloseReason.RejectOnOpenAccountEquity
           sb.Append(" failed since it would exceed your current Max Pip value.")
-        Case FXOrderCloseReason.Severe_Market_Condition
+        Case FXOrderCloseReason.RejectOnOpenMarkedMoved
           sb.Append(" failed due to severe market conditions. ")
-        Case FXOrderCloseReason.Server_Error
+        Case FXOrderCloseReason.RejectOnOpenSystemError
           sb.Append(" failed due to a server error. ")
         Case Else
           sb.Append(" failed! ")

@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds every project, then runs all test assemblies under Mono inside a virtual display.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+dotnet build EvdeLix.sln -nologo -v q || exit 1
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+export MONO_IOMAP=all
+status=0; total=0; failed=0; skipped=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1); rc=$?
+  echo "$out"
+  [ $rc -eq 0 ] || status=1
+  line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
+  [ -n "$line" ] || { status=1; continue; }
+  total=$((total + $(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')))
+  failed=$((failed + $(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/') + $(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')))
+  skipped=$((skipped + $(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')))
+done
+echo "$((total - failed - skipped)) passed, $failed failed, $skipped skipped"
+exit $status
