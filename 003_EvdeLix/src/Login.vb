@@ -9,7 +9,7 @@ Imports FXClientControls
 ''' then runs a two-stage login: platform authentication first, and trade engine login only if the
 ''' platform answers SameVersion. A platform timeout asks the user whether to retry, checks that the
 ''' login service can be located, and repeats the sequence once through RetryLogin. A failed stage
-''' closes the form, while a successful engine login leaves it open. The engine passed to the
+''' closes the form, and so does a successful engine login, for Main to open the console. The engine passed to the
 ''' constructor is the only route to the session and to exception logging.
 ''' </summary>
 Public Class Login
@@ -109,8 +109,9 @@ Public Class Login
             Case PlatformLoginResult.TradeEngineFound
                 myEngine.Session.LoginToTradeEngine(False)
                 Select Case myEngine.Session.ClientSession.LoginStatus
-                    ' An OK engine status leaves the form open; only other statuses close it.
+                    ' An OK engine status closes the form too, so Main goes on to the console.
                     Case FXClientControls.garletra.trade.LoginResult.OK
+                        Me.Close()
                     Case Else
                         ' Login failed
                         Me.Close()
@@ -145,7 +146,7 @@ Public Class Login
                     myEngine.Session.LoginToTradeEngine(False)
                     Select Case myEngine.Session.ClientSession.LoginStatus
                         Case FXClientControls.garletra.trade.LoginResult.OK
-
+                            Me.Close()
                         Case Else
                             ' Login failed
                             Me.Close()

@@ -1,0 +1,23 @@
+Imports FXClientControls
+Imports Xunit
+
+Public Class ServerSessionTests
+    <Fact>
+    Public Sub LoginInfoIsRememberedOnlyWhenAsked()
+        Dim session As New ServerSession("SOFTWARE\EvdeLixTests\" & Guid.NewGuid.ToString("N"))
+        session.SetLoginInfo(0, "1001", "secret", True, False)
+        Assert.Equal("YES", session.GetLoginInfo(LoginInfoType.StoreUserID))
+        Assert.Equal("1001", session.GetLoginInfo(LoginInfoType.UserID))
+        Assert.Equal("NO", session.GetLoginInfo(LoginInfoType.StorePassword))
+        Assert.Equal("", session.GetLoginInfo(LoginInfoType.Password))
+    End Sub
+
+    <Fact>
+    Public Sub TradeSizeIsStoredAndFallsBackToTheDefault()
+        Dim session As New ServerSession("SOFTWARE\EvdeLixTests\" & Guid.NewGuid.ToString("N"))
+        Assert.Equal(3, session.GetTradeSize("CCYTrader1", 3))
+        Assert.Equal(3, session.GetTradeSize("CCYTrader1", 5))
+        session.StoreTradeSize("CCYTrader2", "4")
+        Assert.Equal(4, session.GetTradeSize("CCYTrader2", 1))
+    End Sub
+End Class
