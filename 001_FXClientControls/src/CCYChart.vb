@@ -713,6 +713,10 @@ Public Class CCYChart
         myTimer = New Threading.Timer(AddressOf Me.TimerProc, Nothing, Timeout.Infinite, Timeout.Infinite)
 
         myChartService = New garletra.chart.ChartService
+        Try
+            myChartService.Url = CStr(New System.Configuration.AppSettingsReader().GetValue("ChartService.url", GetType(String)))
+        Catch ex As Exception
+        End Try
         myLog.Log("Chart Loaded with URL " & myChartService.Url)
     End Sub
     ''' <summary>

@@ -17,6 +17,8 @@ Public Class ServerSession
         Try
             myRegRootKey = rootRegKey
             Logout()
+            myLoginURLs = New String() {CStr(New System.Configuration.AppSettingsReader().GetValue("LoginService.url", GetType(String)))}
+        Catch ex As Exception
         Finally
         End Try
     End Sub
