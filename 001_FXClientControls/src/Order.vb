@@ -77,7 +77,7 @@ Public Class Order
                       ByVal atPips As Integer, ByVal status As TradeOrderStatus)
         Me.New()
         myBS = bs
-        CCY = ccy
+        Me.CCY = ccy
         OpenPips = atPips
         ' Stamped in UTC here; the public constructor later replaces it with the web order's
         ' open time.

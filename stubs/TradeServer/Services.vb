@@ -241,7 +241,7 @@ Public Class ChartEngineService
         Dim points As New List(Of chart.QuotePoint)
         Dim now As Date = Date.UtcNow
         For i As Integer = steps To 0 Step -1
-            Dim at As Date = now - TimeSpan.FromTicks(span.Ticks \ steps * i)
+            Dim at As Date = now - TimeSpan.FromTicks((span.Ticks \ steps) * i)
             points.Add(New chart.QuotePoint With {.CCY = id, .Scale = FXClientControls.TradeQuote.PipFactor(id), .QuoteDT = at, .Pips = myMarket.SellPips(id, at)})
         Next
         Return points.ToArray
