@@ -3,11 +3,13 @@
 set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build EvdeLix.sln -nologo -v q || exit 1
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+runner=$(dirname "$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)")
 export MONO_IOMAP=all
 status=0; total=0; failed=0; skipped=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  out=$(timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -noappdomain -parallel none 2>&1); rc=$?
+  # The runner runs from the test's folder, so its configuration file holds the test's settings.
+  cp "$runner"/* "$(dirname "$dll")/"
+  out=$(timeout 1200 xvfb-run -a mono "$(dirname "$dll")/xunit.console.exe" "$dll" -noshadow -noappdomain -parallel none 2>&1); rc=$?
   echo "$out"
   [ $rc -eq 0 ] || status=1
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)

@@ -21,7 +21,10 @@ Module Launcher
                 LaunchEngine.SyncUpdates(lConfig)
             End If
         End If
-        If File.Exists(lConfig.AppFullPath) Then Process.Start(lConfig.AppFullPath)
+        ' The configured paths are joined with backslashes; Mono takes the program's folder
+        ' from the path it is started with, so that one is given with the system's separator.
+        Dim client As String = lConfig.AppFullPath.Replace("\"c, Path.DirectorySeparatorChar)
+        If File.Exists(client) Then Process.Start(New ProcessStartInfo(client) With {.WorkingDirectory = Path.GetDirectoryName(client)})
     End Sub
 
     Private Sub myEngine_OnDownloadComplete(ByVal sender As Object, ByVal e As EventArgs) Handles myEngine.OnDownloadComplete

@@ -282,10 +282,10 @@ Public Class UpdaterService
     ''' The bytes of "app\file"; only files inside the update folder are served.
     ''' </summary>
     Public Function DownloadUpdate(ByVal fileName As String) As FileUpdateInfo
-        Dim parts As String() = fileName.Split("\"c)
-        Dim target As String = Path.GetFullPath(Path.Combine(myFolder, Path.GetFileName(parts(0)), Path.GetFileName(parts(parts.Length - 1))))
+        Dim cut As Integer = fileName.IndexOf("\"c)
+        Dim target As String = Path.Combine(myFolder, Path.GetFileName(fileName.Substring(0, cut)), Path.GetFileName(fileName.Substring(cut + 1)))
         Dim bytes As Byte() = File.ReadAllBytes(target)
-        Return New FileUpdateInfo With {.AppName = parts(0), .FileName = Path.GetFileName(target), .FileSize = bytes.Length, .FileBytes = bytes, _
+        Return New FileUpdateInfo With {.AppName = fileName.Substring(0, cut), .FileName = Path.GetFileName(target), .FileSize = bytes.Length, .FileBytes = bytes, _
             .FileDate = File.GetLastWriteTimeUtc(target)}
     End Function
 End Class
