@@ -44,6 +44,9 @@ Public Module Main
         For frame As Integer = 0 To trace.FrameCount - 1
             Dim sf As StackFrame = trace.GetFrame(frame)
             Dim mi As Reflection.MemberInfo = sf.GetMethod()
+            ' Mono gives frames without a method for the parts of a web call's trace that ran
+            ' elsewhere; they have nothing to log.
+            If mi Is Nothing Then Continue For
             myResult = myResult & mi.DeclaringType.FullName & "." & mi.Name & " ("
             ' If there is some source code information, print it.
             If sf.GetFileName() <> "" Then
