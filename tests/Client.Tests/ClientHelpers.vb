@@ -37,10 +37,24 @@ Public Module Client
     ''' An engine logged in as the Login window does it: platform, then trade engine.
     ''' </summary>
     Public Function LoggedIn(ByVal user As String, ByVal password As String) As TradeClientEngine
-        Dim engine As New TradeClientEngine("EvdeLixTest", "1.0")
+        Dim engine As New TradeClientEngine("EvdeLixTest" & Guid.NewGuid.ToString("N"), "1.0")
         engine.Session.LoginToTradePlatform(1, user, password, "EvdeLix", "1.0")
         engine.Session.LoginToTradeEngine(False)
         Return engine
+    End Function
+
+    ''' <summary>
+    ''' The console for a logged-in account, shown and holding live quotes.
+    ''' </summary>
+    Public Function Console(ByVal engine As TradeClientEngine) As EvdeLix.TradeClientConsole
+        ' The client's Main opens its own log before any form; the forms log through it.
+        Dim log As NSpring.Logging.Logger = NSpring.Logging.Logger.CreateFileLogger(Environment.CurrentDirectory & "\Logs\{yyyy}{mm}{dd}EvdeLixTest_{category}.log")
+        log.Open()
+        GetType(EvdeLix.Login).Assembly.GetType("EvdeLix.Main").GetField("myLog").SetValue(Nothing, log)
+        Dim form As New EvdeLix.TradeClientConsole(engine)
+        form.Show()
+        WaitFor(Function() Find(Of CCYTradeControl)(form, "CCYTrader1").SellPips > 0)
+        Return form
     End Function
 End Module
 
