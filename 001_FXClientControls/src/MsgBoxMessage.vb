@@ -6,7 +6,7 @@ Public Class MsgBoxMessage
     Public MsgTitle As String
     Public MsgBody As String
     Public MsgStyle As MsgBoxStyle
-    Public Sub New(ByVal title As String, ByVal body As String, ByVal style As MsgBoxStyle)
+    Public Sub New(ByVal body As String, ByVal title As String, ByVal style As MsgBoxStyle)
         MsgTitle = title
         MsgBody = body
         MsgStyle = style
