@@ -7,7 +7,7 @@ Imports FXClientControls
 ''' Shows a fixed-size dialog that pre-fills the account number and password from the session's
 ''' saved login info. On Login it stores the entered values and remember choices in the session,
 ''' then runs a two-stage login: platform authentication first, and trade engine login only if the
-''' platform answers SameVersion. A platform timeout asks the user whether to retry, checks that the
+''' platform answers TradeEngineFound. An unreachable login server asks the user whether to retry, checks that the
 ''' login service can be located, and repeats the sequence once through RetryLogin. A failed stage
 ''' closes the form, and so does a successful engine login, for Main to open the console. The engine passed to the
 ''' constructor is the only route to the session and to exception logging.
@@ -97,7 +97,7 @@ Public Class Login
 
     Private Sub RetryLogin()
         ' Repeats the button handler's login sequence after a timeout; here any platform result
-        ' other than SameVersion, including a second Timeout, closes the form with no message.
+        ' other than TradeEngineFound, including a second AuthServerNotFound, closes the form with no message.
         myEngine.Session.SetLoginInfo(0, Me.txtUsername.Text, Me.txtPassword.Text, Me.chkRememberLogin.Checked, Me.chkRememberPassword.Checked)
         Dim lr As PlatformLoginResult = myEngine.Session.LoginToTradePlatform(1, _
                                                                     txtUsername.Text, _
@@ -134,7 +134,7 @@ Public Class Login
             myEngine.Session.SetLoginInfo(0, Me.txtUsername.Text, Me.txtPassword.Text, Me.chkRememberLogin.Checked, Me.chkRememberPassword.Checked)
 
             ' The platform login receives the application's product name and version; only a
-            ' SameVersion answer moves on to the trade engine.
+            ' TradeEngineFound answer moves on to the trade engine.
             Dim lr As PlatformLoginResult = myEngine.Session.LoginToTradePlatform(1, _
                                                                     txtUsername.Text, _
                                                                     txtPassword.Text, _

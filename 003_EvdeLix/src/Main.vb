@@ -5,7 +5,7 @@ Imports System.Threading
 
 ''' <summary>
 ''' Starts the client: it hooks the UI-thread and app-domain unhandled-exception events, opens a
-''' daily file log, then runs the login window and, only if that login is Matched with a positive
+''' daily file log, then runs the login window and, only if that login is OK with a positive
 ''' account ID, runs the trading console. Both forms share one TradeClientEngine, so the console
 ''' uses the session the login left on it. Whatever happens, the poller is stopped and the log
 ''' flushed before exit. Helpers pull a web-service name from exception text and turn server command
@@ -111,7 +111,7 @@ Module Main
     End Function
     ''' <summary>
     ''' Shows a modal dialog whose buttons follow serverMsg.Buttons, then acts on PostCommand, where
-    ''' only Exit has any effect.
+    ''' only ExitApp has any effect.
     ''' </summary>
     Public Sub ProcessServerMsg(ByVal serverMsg As ServerCommandMessage)
         Dim dr As DialogResult

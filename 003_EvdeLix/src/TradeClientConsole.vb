@@ -870,7 +870,7 @@ Partial Public Class TradeClientConsole
         Else
           .SetCellStyle(newRowNo, .Cols("cResult").Index, Nothing)
         End If
-        ' The Expired reason is shown as Expiry; every other reason shows its enum name.
+        ' The Expire reason is shown as Expiry; every other reason shows its enum name.
         If order.CloseReason = FXClientControls.garletra.trade.FXOrderCloseReason.Expire Then
           .SetData(newRowNo, "cReason", "Expiry")
         Else
