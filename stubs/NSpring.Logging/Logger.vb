@@ -31,9 +31,15 @@ Namespace NSpring.Logging
             End Get
         End Property
 
+        ''' <summary>
+        ''' Creates today's file, and its folder, when they are missing.
+        ''' </summary>
         Public Sub Open()
             SyncLock myHeld
                 myIsOpen = True
+                Dim target As String = FilePath
+                Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(target)))
+                File.AppendAllText(target, "")
             End SyncLock
         End Sub
 

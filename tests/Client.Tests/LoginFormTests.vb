@@ -23,3 +23,19 @@ Public Class LoginFormTests
         End Using
     End Sub
 End Class
+
+Public Class StartTests
+    <Fact>
+    Public Sub ClientStartsWithItsDailyLogsAndWaitsAtTheLogin()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, "evdelix-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim exe As String = IO.Path.Combine(TestServer.RepoRoot, "003_EvdeLix", "src", "bin", "Debug", "net48", "EvdeLix.exe")
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = folder})
+            Dim today As String = IO.Path.Combine(folder, "Logs", Date.Now.ToString("yyyyMMdd"))
+            Assert.True(Client.WaitFor(Function() IO.File.Exists(today & "EvdeLix_default.log") AndAlso IO.File.Exists(today & "EvdeLixFX_default.log")))
+            Threading.Thread.Sleep(2000)
+            Assert.False(program.HasExited)
+            program.Kill()
+        End Using
+    End Sub
+End Class
