@@ -8,7 +8,7 @@ Public Class TestServer
     Implements IDisposable
 
     Public ReadOnly BaseUrl As String
-    Private ReadOnly myProcess As Process
+    Private myProcess As Process
 
     Public Shared ReadOnly RepoRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
 
@@ -19,25 +19,36 @@ Public Class TestServer
         probe.Stop()
     End Function
 
+    ''' <summary>
+    ''' Starts the stand-in and waits until it answers; a start that finds the port still held by
+    ''' the connections of a stand-in stopped before is tried again.
+    ''' </summary>
     Public Sub New(ByVal port As Integer, Optional ByVal dataDir As String = Nothing)
         Dim exe As String = Path.Combine(RepoRoot, "stubs", "TradeServer", "bin", "Debug", "net48", "TradeServer.exe")
         Dim start As New ProcessStartInfo("mono", """" & exe & """ " & port & If(dataDir Is Nothing, "", " """ & dataDir & """")) With {.UseShellExecute = False}
         ' The stand-in joins no paths with backslashes and serves a file name holding one as it is.
         start.EnvironmentVariables.Remove("MONO_IOMAP")
-        myProcess = Process.Start(start)
         BaseUrl = "http://127.0.0.1:" & port & "/"
-        For i As Integer = 1 To 100
+        Dim deadline As Date = Date.Now.AddSeconds(90)
+        myProcess = Process.Start(start)
+        While Date.Now < deadline
             Try
                 Using client As New TcpClient("127.0.0.1", port)
                 End Using
-                Exit For
+                Exit While
             Catch ex As SocketException
                 Threading.Thread.Sleep(100)
+                If myProcess.HasExited Then myProcess = Process.Start(start)
             End Try
-        Next
+        End While
     End Sub
 
+    ''' <summary>
+    ''' The client's connections are closed first, so the stand-in leaves its port free.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Net.ServicePointManager.FindServicePoint(New Uri(BaseUrl)).CloseConnectionGroup("")
+        Threading.Thread.Sleep(200)
         If Not myProcess.HasExited Then myProcess.Kill()
         myProcess.WaitForExit()
     End Sub

@@ -11,17 +11,12 @@ Namespace C1.Win.C1Chart
 
     Public Enum FormatEnum
         NumericGeneral
-        NumericManual
-        DateManual
     End Enum
     Public Enum LinePatternEnum
         Solid
-        Dash
-        Dot
     End Enum
     Public Enum TickMarksEnum
         None
-        Outside
     End Enum
     Public Enum AnnotationMethodEnum
         Values
@@ -29,7 +24,6 @@ Namespace C1.Win.C1Chart
     End Enum
     Public Enum SeriesDisplayEnum
         Show
-        Hide
         ExcludeHoles
     End Enum
     Public Enum TrendLineTypeEnum

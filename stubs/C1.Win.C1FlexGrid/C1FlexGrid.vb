@@ -10,7 +10,6 @@ Imports System.Windows.Forms
 
 Namespace C1.Win.C1FlexGrid.Util.BaseControls
     Public Enum BorderStyleEnum
-        None
         FixedSingle
         Fixed3D
     End Enum
@@ -20,21 +19,16 @@ Namespace C1.Win.C1FlexGrid
 
     Public Enum AllowDraggingEnum
         None
-        Columns
     End Enum
     Public Enum AllowResizingEnum
         None
-        Columns
-        Rows
         Both
     End Enum
     Public Enum AllowSortingEnum
         None
-        SingleColumn
     End Enum
     Public Enum AllowMergingEnum
         None
-        Free
         FixedOnly
     End Enum
     Public Enum EditFlags
@@ -42,19 +36,14 @@ Namespace C1.Win.C1FlexGrid
     End Enum
     Public Enum FocusRectEnum
         None
-        Light
     End Enum
     Public Enum HighLightEnum
-        Always
-        WithFocus
         Never
     End Enum
     Public Enum KeyActionEnum
         None
-        MoveDown
     End Enum
     Public Enum SelectionModeEnum
-        [Default]
         Cell
     End Enum
     <Flags()> Public Enum TreeStyleFlags
@@ -67,12 +56,9 @@ Namespace C1.Win.C1FlexGrid
     End Enum
     <Flags()> Public Enum SortFlags
         None = 0
-        Ascending = 1
         Descending = 2
     End Enum
     <Flags()> Public Enum ClearFlags
-        Content = 1
-        Style = 2
         UserData = 4
     End Enum
     Public Enum CellStyleEnum
@@ -90,7 +76,6 @@ Namespace C1.Win.C1FlexGrid
         ForeColor = 4
     End Enum
     <Flags()> Public Enum PrintGridFlags
-        None = 0
         FitToPageWidth = 1
         ShowPreviewDialog = 2
         ShowPrintDialog = 4
@@ -710,7 +695,7 @@ Namespace C1.Win.C1FlexGrid
         ''' </summary>
         Private Sub StartEditing(ByVal typed As String)
             If myEditor IsNot Nothing OrElse myRow < Rows.Fixed OrElse myCol < 0 Then Return
-            If Not Cols(myCol).AllowEditing Then Return
+            If Not Cols(myCol).AllowEditing OrElse Not Cols(myCol).Visible Then Return
             Dim rowList As List(Of Integer) = ShownRows()
             If Not rowList.Contains(myRow) Then Return
             Dim bounds As Rectangle = ColumnBounds(ClientSize.Width)(myCol)

@@ -20,6 +20,19 @@ Public Class LoginJobTests
     End Sub
 
     <Fact>
+    Public Sub LoginWindowOffersARetryWhenTheLoginServerIsUnreachable()
+        Using dialogs As New Dialogs With {.Button = "No"}
+            Dim engine As New TradeClientEngine("EvdeLixTest", "1.0")
+            Using form As New EvdeLix.Login(engine)
+                form.Show()
+                Client.Find(Of Button)(form, "btnLogin").PerformClick()
+                Assert.Equal(New String() {"Authentication server timeout"}, dialogs.Captions.ToArray)
+                Assert.False(form.Visible)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PlatformLoginAnswersByServerAndCredentials()
         Dim session As ServerSession = New TradeClientEngine("EvdeLixTest", "1.0").Session
         Assert.Equal(PlatformLoginResult.AuthServerNotFound, session.LoginToTradePlatform(1, "1001", "demo1", "EvdeLix", "1.0"))
