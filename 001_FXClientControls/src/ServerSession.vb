@@ -17,9 +17,11 @@ Public Class ServerSession
         Try
             myRegRootKey = rootRegKey
             Logout()
+        Finally
+        End Try
+        Try
             myLoginURLs = New String() {CStr(New System.Configuration.AppSettingsReader().GetValue("LoginService.url", GetType(String)))}
         Catch ex As Exception
-        Finally
         End Try
     End Sub
     ReadOnly Property ClientSession() As ClientSession
