@@ -62,8 +62,11 @@ Module Main
                 If myEngine.Session.ClientSession.LoginStatus = LoginResult.OK Then
                     If myEngine.Session.Account.AccountID > 0 Then
                         ' A second message loop on the same thread, started only after the login
-                        ' loop has ended.
-                        Application.Run(New TradeClientConsole(myEngine))
+                        ' loop has ended. ConsoleClosed ends it.
+                        Dim console As New TradeClientConsole(myEngine)
+                        AddHandler console.Disposed, AddressOf ConsoleClosed
+                        console.Show()
+                        Application.Run()
                     End If
                 End If
             End If
@@ -79,6 +82,21 @@ Module Main
         End Try
         Application.Exit()
 
+    End Sub
+
+    ''' <summary>
+    ''' Ends the console's message loop once it is idle after the console closed (Disposed, which Mono
+    ''' raises on every close). Under Mono a DoEvents still running at the close (a refresh queued
+    ''' before the poller stopped, or the one that ran the lost-server exit) would take a quit message
+    ''' sent while it runs, and the loop would never end.
+    ''' </summary>
+    Private Sub ConsoleClosed(ByVal sender As Object, ByVal e As EventArgs)
+        AddHandler Application.Idle, AddressOf ExitConsoleLoop
+    End Sub
+
+    Private Sub ExitConsoleLoop(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
+        Application.ExitThread()
     End Sub
 
     ''' <summary>

@@ -15,8 +15,21 @@ Module Example
         If engine.Session.ClientSession IsNot Nothing AndAlso engine.Session.ClientSession.LoginStatus = LoginResult.OK Then
             Dim console As New TradeClientConsole_base
             console.InitForm(engine)
-            Application.Run(console)
+            ' As in the client's Main: the loop ends once idle after the console is disposed, as
+            ' under Mono a DoEvents running at the close would take the quit message.
+            AddHandler console.Disposed, AddressOf ConsoleClosed
+            console.Show()
+            Application.Run()
         End If
         engine.StopPoller()
+    End Sub
+
+    Private Sub ConsoleClosed(ByVal sender As Object, ByVal e As EventArgs)
+        AddHandler Application.Idle, AddressOf ExitConsoleLoop
+    End Sub
+
+    Private Sub ExitConsoleLoop(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
+        Application.ExitThread()
     End Sub
 End Module

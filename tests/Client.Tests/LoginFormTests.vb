@@ -38,4 +38,68 @@ Public Class StartTests
             program.Kill()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Runs the client's Main on a thread and in a domain of its own, as the program runs on its
+    ''' main thread, with a user who logs in and, once the console shows quotes, closes it (or
+    ''' loses the server and answers its message) and answers Yes to the exit question; Main must
+    ''' then return.
+    ''' </summary>
+    <Theory>
+    <InlineData(False, "Exit Pip Trader")>
+    <InlineData(True, "Server unreachable,Exit Pip Trader")>
+    Public Sub ClientEndsAfterItsConsoleIsClosed(ByVal serverLost As Boolean, ByVal dialogs As String)
+        Using server As New TestServer(Client.Port)
+            ' The program reads the settings beside it, so it runs from a folder whose settings
+            ' hold the test's port.
+            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, "evdelix-" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(folder)
+            For Each file As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll").Concat({GetType(EvdeLix.Login).Assembly.Location})
+                IO.File.Copy(file, IO.Path.Combine(folder, IO.Path.GetFileName(file)))
+            Next
+            IO.File.Copy(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, IO.Path.Combine(folder, "EvdeLix.exe.config"))
+            Dim domain As AppDomain = AppDomain.CreateDomain("client", Nothing, New AppDomainSetup With {.ApplicationBase = folder})
+            domain.SetData("serverLost", serverLost)
+            Dim program As New Threading.Thread(Sub()
+                                                    domain.DoCallBack(AddressOf StartUser)
+                                                    domain.ExecuteAssembly(IO.Path.Combine(folder, "EvdeLix.exe"))
+                                                End Sub)
+            program.SetApartmentState(Threading.ApartmentState.STA)
+            program.Start()
+            If serverLost Then
+                Assert.True(Client.WaitFor(Function() domain.GetData("quotes") IsNot Nothing, 60))
+                server.Dispose()
+            End If
+            Assert.True(program.Join(TimeSpan.FromSeconds(90)))
+            domain.DoCallBack(AddressOf ReportDialogs)
+            Assert.Equal(dialogs, domain.GetData("dialogs"))
+        End Using
+    End Sub
+
+    Private Shared myUser As Timer
+    Private Shared myDialogs As Dialogs
+
+    Private Shared Sub StartUser()
+        myDialogs = New Dialogs With {.Button = "Yes"}
+        myUser = New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler myUser.Tick, AddressOf ActAsUser
+    End Sub
+
+    Private Shared Sub ReportDialogs()
+        AppDomain.CurrentDomain.SetData("dialogs", String.Join(",", myDialogs.Captions))
+    End Sub
+
+    Private Shared Sub ActAsUser(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray
+            If TypeOf f Is EvdeLix.Login AndAlso f.Visible Then
+                Client.Find(Of TextBox)(f, "txtUsername").Text = "1001"
+                Client.Find(Of TextBox)(f, "txtPassword").Text = "demo1"
+                Client.Find(Of Button)(f, "btnLogin").PerformClick()
+            ElseIf TypeOf f Is EvdeLix.TradeClientConsole AndAlso Client.Find(Of CCYTradeControl)(f, "CCYTrader1").SellPips > 0 Then
+                myUser.Stop()
+                AppDomain.CurrentDomain.SetData("quotes", True)
+                If Not CBool(AppDomain.CurrentDomain.GetData("serverLost")) Then f.Close()
+            End If
+        Next
+    End Sub
 End Class
