@@ -615,7 +615,7 @@ Namespace C1.Win.C1FlexGrid
             Return value.ToString
         End Function
 
-        Private Sub DrawRows(ByVal g As Graphics, ByVal rowList As List(Of Integer), ByVal origin As Point, ByVal width As Integer, ByVal scale As Single)
+        Private Sub DrawRows(ByVal g As Graphics, ByVal rowList As List(Of Integer), ByVal origin As Point, ByVal width As Integer, ByVal scale As Single, Optional ByVal printing As Boolean = False)
             Dim bounds As Dictionary(Of Integer, Rectangle) = ColumnBounds(CInt(width / scale))
             Dim y As Integer = origin.Y
             For Each r As Integer In rowList
@@ -627,7 +627,11 @@ Namespace C1.Win.C1FlexGrid
                         g.FillRectangle(back, cell)
                         g.DrawRectangle(SystemPens.ControlDark, cell)
                         Dim f As Font = If(scale = 1, style.Font, New Font(style.Font.FontFamily, style.Font.Size * scale))
-                        g.DrawString(CellText(r, c), f, fore, cell, New StringFormat With {.LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.Character})
+                        If printing Then
+                            PrintText(g, CellText(r, c), f, fore, cell.X + 2, cell.Y + (cell.Height - f.GetHeight(g)) / 2, StringAlignment.Near)
+                        Else
+                            g.DrawString(CellText(r, c), f, fore, cell, New StringFormat With {.LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.Character})
+                        End If
                     End Using
                     If r = myRow AndAlso c = myCol AndAlso scale = 1 Then g.DrawRectangle(Pens.Black, New Rectangle(cell.X + 1, cell.Y + 1, cell.Width - 2, cell.Height - 2))
                 Next
@@ -767,7 +771,7 @@ Namespace C1.Win.C1FlexGrid
                     page += 1
                     DrawHeadLine(e.Graphics, header, PrintParameters.HeaderFont, area.Left, area.Top - 20, area.Width, page, pages)
                     Dim count As Integer = Math.Min(perPage, rowList.Count - nextRow)
-                    DrawRows(e.Graphics, rowList.GetRange(nextRow, count), area.Location, area.Width, scale)
+                    DrawRows(e.Graphics, rowList.GetRange(nextRow, count), area.Location, area.Width, scale, True)
                     nextRow += count
                     DrawHeadLine(e.Graphics, footer, PrintParameters.FooterFont, area.Left, area.Bottom, area.Width, page, pages)
                     e.HasMorePages = nextRow < rowList.Count
@@ -798,8 +802,19 @@ Namespace C1.Win.C1FlexGrid
             Dim parts As String() = String.Format(text, page, pages).Split(ControlChars.Tab)
             Dim aligns As StringAlignment() = {StringAlignment.Near, StringAlignment.Center, StringAlignment.Far}
             For i As Integer = 0 To Math.Min(parts.Length, 3) - 1
-                g.DrawString(parts(i), If(f, Font), Brushes.Black, New RectangleF(x, y, width, 20), New StringFormat With {.Alignment = aligns(i)})
+                PrintText(g, parts(i), If(f, Font), Brushes.Black, x + i * width \ 2, y, aligns(i))
             Next
+        End Sub
+
+        ''' <summary>
+        ''' On a printer page Mono draws no text given a layout rectangle and misplaces text given a
+        ''' point away from the origin, so printed texts are drawn at the origin of a moved page.
+        ''' </summary>
+        Private Shared Sub PrintText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal x As Single, ByVal y As Single, ByVal align As StringAlignment)
+            Dim state As Drawing2D.GraphicsState = g.Save()
+            g.TranslateTransform(x, y)
+            g.DrawString(text, f, b, 0, 0, New StringFormat With {.Alignment = align})
+            g.Restore(state)
         End Sub
     End Class
 

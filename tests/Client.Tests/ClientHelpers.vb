@@ -60,7 +60,7 @@ End Module
 
 ''' <summary>
 ''' While alive, answers each modal dialog the code shows with the given button (closing those
-''' without one), typing Input into its text boxes, and records the dialogs' captions.
+''' without one), typing Input, if any, into its text boxes, and records the dialogs' captions.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -83,9 +83,11 @@ Public Class Dialogs
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray
             If Not f.Modal OrElse Not f.Visible Then Continue For
             Captions.Add(f.Text)
-            For Each box As TextBox In AllControls(f).OfType(Of TextBox)()
-                box.Text = Input
-            Next
+            If Input <> "" Then
+                For Each box As TextBox In AllControls(f).OfType(Of TextBox)()
+                    box.Text = Input
+                Next
+            End If
             Dim choice As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = Button)
             If choice Is Nothing Then choice = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK")
             If choice Is Nothing Then f.Close() Else choice.PerformClick()

@@ -162,8 +162,12 @@ Public Class ConsoleJobTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Prints on the machine's default printer, the PDF queue of README's printer stand-in, and
+    ''' reads the text of the PDF it writes.
+    ''' </summary>
     <Fact>
-    Public Sub SettlementsWindowListsTheDepositAndPreviewsItsPrint()
+    Public Sub SettlementsWindowListsTheDepositAndPrintsIt()
         Using server As New TestServer(Client.Port), dialogs As New Dialogs
             Dim engine As TradeClientEngine = Client.LoggedIn("1001", "demo1")
             Using form As EvdeLix.TradeClientConsole = Client.Console(engine)
@@ -174,7 +178,17 @@ Public Class ConsoleJobTests
                 Assert.Equal("Deposit", lines.GetData(1, "cDescription"))
                 Assert.Equal(10000, lines.GetData(1, "cSum"))
                 Client.Find(Of Button)(report, "btnPreview").PerformClick()
-                Assert.NotEmpty(dialogs.Captions)
+                Dim folder As New IO.DirectoryInfo(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
+                Dim started As Date = Date.Now.AddSeconds(-1)
+                Client.Find(Of Button)(report, "btnPrint").PerformClick()
+                ' The preview window, untitled under Mono, and the print dialog: no error message.
+                Assert.Equal({"", "Print"}, dialogs.Captions)
+                Assert.True(Client.WaitFor(Function() folder.Exists AndAlso folder.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime > started), 60))
+                Threading.Thread.Sleep(1000)
+                Dim pdf As String = folder.GetFiles("*.pdf").OrderBy(Function(f) f.LastWriteTime).Last.FullName
+                Using text As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Assert.Contains("Deposit", text.StandardOutput.ReadToEnd)
+                End Using
                 report.Close()
                 engine.StopPoller()
             End Using
