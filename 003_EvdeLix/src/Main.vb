@@ -67,6 +67,7 @@ Module Main
                         AddHandler console.Disposed, AddressOf ConsoleClosed
                         console.Show()
                         Application.Run()
+                        RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
                     End If
                 End If
             End If
@@ -85,18 +86,17 @@ Module Main
     End Sub
 
     ''' <summary>
-    ''' Ends the console's message loop once it is idle after the console closed (Disposed, which Mono
-    ''' raises on every close). Under Mono a DoEvents still running at the close (a refresh queued
-    ''' before the poller stopped, or the one that ran the lost-server exit) would take a quit message
-    ''' sent while it runs, and the loop would never end.
+    ''' From the console's close (Disposed, which Mono raises on every close) until its message loop
+    ''' has ended, each idle moment outside a dialog asks the loop to end. Under Mono a DoEvents still
+    ''' running (a refresh queued before the poller stopped, or the one that ran the lost-server
+    ''' exit) takes the quit message sent while it runs, so one request is not enough.
     ''' </summary>
     Private Sub ConsoleClosed(ByVal sender As Object, ByVal e As EventArgs)
         AddHandler Application.Idle, AddressOf ExitConsoleLoop
     End Sub
 
     Private Sub ExitConsoleLoop(ByVal sender As Object, ByVal e As EventArgs)
-        RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
-        Application.ExitThread()
+        If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal) Then Application.ExitThread()
     End Sub
 
     ''' <summary>

@@ -15,11 +15,12 @@ Module Example
         If engine.Session.ClientSession IsNot Nothing AndAlso engine.Session.ClientSession.LoginStatus = LoginResult.OK Then
             Dim console As New TradeClientConsole_base
             console.InitForm(engine)
-            ' As in the client's Main: the loop ends once idle after the console is disposed, as
-            ' under Mono a DoEvents running at the close would take the quit message.
+            ' As in the client's Main: once the console is disposed, each idle moment outside a
+            ' dialog asks the loop to end, as under Mono a running DoEvents takes the quit message.
             AddHandler console.Disposed, AddressOf ConsoleClosed
             console.Show()
             Application.Run()
+            RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
         End If
         engine.StopPoller()
     End Sub
@@ -29,7 +30,6 @@ Module Example
     End Sub
 
     Private Sub ExitConsoleLoop(ByVal sender As Object, ByVal e As EventArgs)
-        RemoveHandler Application.Idle, AddressOf ExitConsoleLoop
-        Application.ExitThread()
+        If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal) Then Application.ExitThread()
     End Sub
 End Module

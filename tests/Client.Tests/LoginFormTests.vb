@@ -65,6 +65,7 @@ Public Class StartTests
                                                     domain.ExecuteAssembly(IO.Path.Combine(folder, "EvdeLix.exe"))
                                                 End Sub)
             program.SetApartmentState(Threading.ApartmentState.STA)
+            program.IsBackground = True
             program.Start()
             If serverLost Then
                 Assert.True(Client.WaitFor(Function() domain.GetData("quotes") IsNot Nothing, 60))
