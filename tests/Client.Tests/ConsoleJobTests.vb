@@ -183,7 +183,7 @@ Public Class ConsoleJobTests
                 Client.Find(Of Button)(report, "btnPrint").PerformClick()
                 ' The preview window, untitled under Mono, and the print dialog: no error message.
                 Assert.Equal({"", "Print"}, dialogs.Captions)
-                Assert.True(Client.WaitFor(Function() folder.Exists AndAlso folder.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime > started), 60))
+                Assert.True(Client.WaitFor(Function() IO.Directory.Exists(folder.FullName) AndAlso folder.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime > started), 60))
                 Threading.Thread.Sleep(1000)
                 Dim pdf As String = folder.GetFiles("*.pdf").OrderBy(Function(f) f.LastWriteTime).Last.FullName
                 Using text As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
