@@ -26,8 +26,8 @@ Public Class LaunchEngine
                 myDownThread = New Thread(AddressOf DownloadUpdate)
             End If
         End If
-        myDownThread.Name = "Update Downloader Thread"
         If Not myDownThread.IsAlive Then
+            myDownThread.Name = "Update Downloader Thread"
             myDownThread.Start()
         End If
     End Sub
@@ -52,6 +52,7 @@ Public Class LaunchEngine
     Private Sub DownloadUpdate()
         Dim us As New garletra.updater.Updater
         us.Url = myLaunchConfig.UpdateServiceUrl
+        filesToUpdate = Nothing
         Try
             filesToUpdate = us.GetUpdateFileInfo(myLaunchConfig.LauncherName)
         Catch ex As Exception
@@ -61,7 +62,11 @@ Public Class LaunchEngine
             If Not filesToUpdate Is Nothing Then
                 Dim fx As Integer
                 Try
-                    DownloadDirCleaned()
+                    If Not DownloadDirCleaned() Then
+                        myLaunchConfig.Phase = UpdatePhase.UpdateFailed
+                        RaiseEvent OnDownloadFailed(Me, New EventArgs)
+                        Exit Sub
+                    End If
                     For fx = 0 To filesToUpdate.GetUpperBound(0)
                         DownloadFile(filesToUpdate(fx))
                     Next
@@ -129,6 +134,7 @@ Public Class LaunchEngine
                     Exit While
                 Catch ex As Exception
                     Debug.WriteLine("Unable to save " & file.AppName, file.FileName & " err: " & ex.Message)
+                    If Not fo Is Nothing Then fo.Close()
                     retry = retry + 1
                     System.Threading.Thread.Sleep(100)
                 End Try

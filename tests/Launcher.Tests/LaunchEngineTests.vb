@@ -74,4 +74,19 @@ Public Class LaunchEngineTests
         Assert.False(File.Exists(Path.Combine(home, "outside.txt")))
         Assert.Equal("old", File.ReadAllText(Path.Combine(home, "Current", "a.txt")))
     End Sub
+
+    <Fact>
+    Public Sub SecondStartWhileTheDownloadRunsChangesNothing()
+        ' A service that takes the connection and never answers keeps the download running.
+        Dim silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        silent.Start()
+        Dim config As New EvdeLix.LauncherConfig(0)
+        config.UpdateServiceUrl = "http://127.0.0.1:" & CType(silent.LocalEndpoint, Net.IPEndPoint).Port & "/update/updater.asmx"
+        Dim engine As New EvdeLix.LaunchEngine
+        engine.StartDownloader(config)
+        Threading.Thread.Sleep(500)
+        engine.StartDownloader(config)
+        engine.StopDownloader()
+        silent.Stop()
+    End Sub
 End Class
