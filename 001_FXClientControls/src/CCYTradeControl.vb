@@ -427,8 +427,8 @@ Public Class CCYTradeControl
             pb = myBuyPips.ToString
 
             ' A value with fewer than two digits, or fewer digits than myDecimalPos, makes
-            ' Substring throw. The Catch then shows placeholders, and TradingEnabled keeps its
-            ' previous value.
+            ' Substring throw. The Catch then shows placeholders and turns trading off until the
+            ' next good quote.
             SellBig.Text = s.Substring(s.Length - 2, 2)
             BuyBig.Text = pb.Substring(pb.Length - 2, 2)
             SellFull.Text = s.Substring(0, myDecimalPos) & "." & s.Substring(myDecimalPos, s.Length - myDecimalPos)
@@ -440,6 +440,7 @@ Public Class CCYTradeControl
 
         Catch ex As Exception
             ResetQuotes()
+            TradingEnabled = False
         End Try
     End Sub
 
@@ -571,20 +572,20 @@ Public Class CCYTradeControl
 
     ''' <summary>
     ''' Fires once per trade click, after myTradeButtonEnablerInterval milliseconds, and re-enables
-    ''' both buttons. It stops itself so it does not keep ticking.
+    ''' both buttons unless trading is suspended. It stops itself so it does not keep ticking.
     ''' </summary>
     Private Sub tmrTradeButtonEnabler_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrTradeButtonEnabler.Tick
-        SellBtn.Enabled = True
-        BuyBtn.Enabled = True
+        SellBtn.Enabled = myTradingEnabled
+        BuyBtn.Enabled = myTradingEnabled
         tmrTradeButtonEnabler.Stop()
     End Sub
 
     ''' <summary>
     ''' Shows placeholder quotes and rebuilds the title from myCCY. It does not touch the TradeSize
-    ''' label, and the size it stores is replaced by the next HandleTradeSizeChange.
+    ''' label, and the size it stores is the one that label shows for the current index.
     ''' </summary>
     Public Sub ResetQuotes()
-        myTradeSize = 1200000
+        myTradeSize = myPipValues(myTradeSizeIdx) * If(mySizeMode = TradeSizeMode.TradeSize, 10000, 1)
         ' With delimiter "/", "EURUSD" becomes "EUR/USD". An empty delimiter shows the six letters
         ' unchanged.
         If (myCCYTitleDelemitter.Length) > 0 Then
@@ -611,8 +612,9 @@ Public Class CCYTradeControl
         Set(ByVal Value As Boolean)
             myTradingEnabled = Value
 
-            SellBtn.Enabled = myTradingEnabled
-            BuyBtn.Enabled = myTradingEnabled
+            ' During the lockout after a trade click the timer's tick enables the buttons.
+            SellBtn.Enabled = myTradingEnabled And Not tmrTradeButtonEnabler.Enabled
+            BuyBtn.Enabled = myTradingEnabled And Not tmrTradeButtonEnabler.Enabled
         End Set
     End Property
 
@@ -664,8 +666,8 @@ Public Class CCYTradeControl
     Private myBuyBtnHooverForeColor As Color = Color.Black
     Private mySellBtnHooverForeColor As Color = Color.Black
 
-    Private myBuyBtnBackColor As Color = Color.Black
-    Private mySellBtnBackColor As Color = Color.Black
+    Private myBuyBtnBackColor As Color = Color.FromArgb(-11889516)
+    Private mySellBtnBackColor As Color = Color.FromArgb(-16763852)
     Private myBuyBtnForeColor As Color = Color.White
     Private mySellBtnForeColor As Color = Color.White
 

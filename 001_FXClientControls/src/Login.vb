@@ -253,9 +253,9 @@ Partial Public Class Login_base
 					End If
 				Case PlatformLoginResult.LoginFailed
 					iFailed += 1
-					' The counter must exceed 3, so the first three failures show the
-					' try-again message and the fourth shows the final message and closes.
-					If iFailed > 3 Then
+					' The first two failures show the try-again message and the third shows
+					' the final message and closes.
+					If iFailed >= 3 Then
 						MsgBox(LoginFailed3TimesMsg.MsgBody, LoginFailed3TimesMsg.MsgStyle, LoginFailed3TimesMsg.MsgTitle)
 						Me.Close()
 					Else

@@ -2,11 +2,11 @@ imports NSpring.Logging
 
 Public Module Main
     ''' <summary>
-    ''' Both bounds are parsed from text by Date.Parse with the current culture when the module
+    ''' Both bounds are parsed from text by Date.Parse with the invariant culture when the module
     ''' loads, giving 1 February of the years 9000 and 1000.
     ''' </summary>
-    Public DateMax As DateTime = Date.Parse("Feb 1,9000")
-    Public DateMin As DateTime = Date.Parse("Feb 1, 1000")
+    Public DateMax As DateTime = Date.Parse("Feb 1,9000", Globalization.CultureInfo.InvariantCulture)
+    Public DateMin As DateTime = Date.Parse("Feb 1, 1000", Globalization.CultureInfo.InvariantCulture)
     Public TradeSizeModePipValue As Boolean = True
     ''' <summary>
     ''' Shared logger that must be assigned before LogExceptionInfo runs, because that method
@@ -25,11 +25,13 @@ Public Module Main
     End Sub
 
     ''' <summary>
-    ''' Logs the inner exception's text first, then walks the stack frames of e and logs the
-    ''' type and method, the source position when known, the IL offset when known and the native
-    ''' offset.
+    ''' Logs the caller's message and the inner exception's text first, then walks the stack
+    ''' frames of e and logs, one line each, the type and method, the source position when known,
+    ''' the IL offset when known and the native offset.
     ''' </summary>
     Sub LogExceptionInfo(ByVal e As System.Exception, Optional ByVal msg As String = "No comment")
+
+        myLog.Log(msg)
 
         If Not (e.InnerException Is Nothing) Then
             myLog.Log("INNER: " & e.InnerException.ToString())
@@ -47,7 +49,7 @@ Public Module Main
             ' Mono gives frames without a method for the parts of a web call's trace that ran
             ' elsewhere; they have nothing to log.
             If mi Is Nothing Then Continue For
-            myResult = myResult & mi.DeclaringType.FullName & "." & mi.Name & " ("
+            myResult = mi.DeclaringType.FullName & "." & mi.Name & " ("
             ' If there is some source code information, print it.
             If sf.GetFileName() <> "" Then
                 ' GetFileName gives Nothing when no symbols are loaded, and VB compares
@@ -69,5 +71,21 @@ Public Module Main
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' A remembered password is kept encrypted for the current user; a stored text that does not
+    ''' decrypt, such as an empty one, reads as empty.
+    ''' </summary>
+    Function ProtectPassword(ByVal pwd As String) As String
+        Return Convert.ToBase64String(Security.Cryptography.ProtectedData.Protect(Text.Encoding.UTF8.GetBytes(pwd), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    Function UnprotectPassword(ByVal stored As String) As String
+        Try
+            Return Text.Encoding.UTF8.GetString(Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(stored), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
 
 End Module

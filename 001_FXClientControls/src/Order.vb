@@ -107,12 +107,12 @@ Public Class Order
         myBS = CType(buyOrSell, TradeOrderType)
 
         CCY = ccyID
-        OpenPips = openPips
-        OpenDT = openDT
-        MaxExit = maxExit
-        MinExit = minExit
-        Expire = expire
-        SMS = smsAlert
+        Me.OpenPips = openPips
+        Me.OpenDT = openDT
+        Me.MaxExit = maxExit
+        Me.MinExit = minExit
+        Me.Expire = expire
+        Me.SMS = smsAlert
         Me.Size = size
     End Sub
 
@@ -389,7 +389,7 @@ Public Class Order
             If Status <> TradeOrderStatus.Closed Then
                 myStatus = TradeOrderStatus.Closed
                 myClosePips = .ClosePips
-                myCloseDT = .CloseDT
+                myCloseDT = .CloseDT.ToUniversalTime
                 myProfitLoss = .Result
                 myResult = .Result
                 If .CloseReason <> look.FXOrderCloseReason.ErrUnknown Then

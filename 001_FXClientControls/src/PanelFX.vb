@@ -41,7 +41,9 @@ Public Class PanelFX
             myBDC = value
             ' Draws at once on a new Graphics so the change shows before the next paint;
             ' OnPaint redraws the border from myBDC after that.
-            ControlPaint.DrawBorder(Me.CreateGraphics, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
+            Using g As Graphics = Me.CreateGraphics
+                ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
+            End Using
 
         End Set
     End Property
@@ -50,7 +52,7 @@ Public Class PanelFX
         Dim g As Graphics = e.Graphics
         ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
         Me.BackColor = myBC
-
+        MyBase.OnPaint(e)
     End Sub
 
 

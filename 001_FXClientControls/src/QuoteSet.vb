@@ -20,6 +20,7 @@ Public Class TradeQuote
     ''' </summary>
     Public Sub New(ByVal ccy As Integer, ByVal sellPips As Integer, ByVal buyPips As Integer, Optional ByVal age As Integer = 0)
         Me.new(ccy)
+        myAge = age
         Change(sellPips, buyPips, False)
     End Sub
 

@@ -64,7 +64,7 @@ Public Class ServerSession
             Return myServerAccount
         End Get
         Set(ByVal Value As Account)
-            SyncLock myServerAccount
+            SyncLock Me
                 myServerAccount = Value
             End SyncLock
         End Set
@@ -99,7 +99,7 @@ Public Class ServerSession
         End If
         If storePwd Then
             SetRegValue("RememberPassword", "YES")
-            SetRegValue("Password", pwd)
+            SetRegValue("Password", ProtectPassword(pwd))
         Else
             SetRegValue("RememberPassword", "NO")
             SetRegValue("Password", "")
@@ -110,7 +110,7 @@ Public Class ServerSession
         Dim ret As String = ""
         Select Case type
             Case LoginInfoType.Password
-                ret = GetRegValue("Password")
+                ret = UnprotectPassword(GetRegValue("Password"))
             Case LoginInfoType.StorePassword
                 ret = GetRegValue("RememberPassword")
             Case LoginInfoType.StoreUserID
@@ -270,6 +270,7 @@ Public Class ServerSession
                     myTradeEngineType = login.Modes.Test.ToString
                     tService = New trade.TradeService
                     tService.Url = "http://trading.fxbroker.example/test/trade.asmx"
+                    myTradeServiceUrl = tService.Url
                     res = PlatformLoginResult.TradeEngineFound
                 End If
 
@@ -390,6 +391,7 @@ Public Class ServerSession
             SetRegValue(name, CStr(defaultValue))
             Return defaultValue
         End Try
+        Return defaultValue
     End Function
     Private Sub SetRegValue(ByVal valName As String, ByVal val As String)
         Dim key As Microsoft.Win32.RegistryKey

@@ -75,13 +75,14 @@ Public Class SettlementsReport2
         ' that we want them to look.
         Dim printDoc As System.Drawing.Printing.PrintDocument = grdSettlements.PrintParameters.PrintDocument
         Dim headerTemplate As String
-        Dim title As String
+        Dim title As String = "Settlements"
         With printDoc.DefaultPageSettings
         End With
 
         If header.Length < 1 Then
             title = "Settlements for Account " & myEngine.Session.Account.AccountNo
             headerTemplate = DateTime.UtcNow.ToLongDateString & vbTab & DateTime.UtcNow.ToLongTimeString & vbTab & "Page {0} of {1}"
+            header = headerTemplate
         End If
         ' Set up the grid to print to look the way that you want it to.
         With grdSettlements.PrintParameters
@@ -96,11 +97,11 @@ Public Class SettlementsReport2
         ' if the grid has not already been given one, the PrintGridFlags that
         ' you want, along with the header and footer strings.
         If preview Then
-            ' "Settlements" is the document name handed to PrintGrid; header and footer pass
+            ' The title is the document name handed to PrintGrid; header and footer pass
             ' through unchanged.
-            grdSettlements.PrintGrid("Settlements", C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, header, footer)
+            grdSettlements.PrintGrid(title, C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, header, footer)
         Else
-            grdSettlements.PrintGrid("Settlements", C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog, header, footer)
+            grdSettlements.PrintGrid(title, C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog, header, footer)
         End If
 
     End Sub

@@ -64,7 +64,7 @@ Public Class StoredUserLoginInfo
         Get
             Try
                 If StorePassword Then
-                    myPassword = GetRegValue("Password")
+                    myPassword = UnprotectPassword(GetRegValue("Password"))
                 End If
                 Return myPassword
             Catch ex As Exception
@@ -72,7 +72,7 @@ Public Class StoredUserLoginInfo
             End Try
         End Get
         Set(ByVal Value As String)
-            SetRegValue("Password", Value)
+            If StorePassword Then SetRegValue("Password", ProtectPassword(Value))
             myPassword = Value
         End Set
     End Property

@@ -204,7 +204,13 @@ Public Class Ticker
             Main.DebugThreadID("Ticker.RebuildTickerContent")
             ' This also removes the template controls from the panel, but the fields still
             ' reference them, so their font, height and colors can still be read below.
+            Dim oldControls(TickerPanel.Controls.Count - 1) As Control
+            TickerPanel.Controls.CopyTo(oldControls, 0)
             TickerPanel.Controls.Clear()
+            ' The message labels of the last pass go with their handles; the templates stay.
+            For Each oldControl As Control In oldControls
+                If TypeOf oldControl.Tag Is TickerMessage Then oldControl.Dispose()
+            Next
             Dim g As Graphics = Me.CreateGraphics
             Dim nextXPos As Integer = TickerPanel.Width
             Dim DeleteMeList As New ArrayList
@@ -255,6 +261,7 @@ Public Class Ticker
                     End If
                 Next
             End SyncLock
+            g.Dispose()
         Catch ex As Exception
             Debug.WriteLine(ex.ToString)
         Finally

@@ -145,6 +145,12 @@ Partial Public Class TradeClientConsole_base
     RemoveHandler myEngine_Base.OnOrderUpdate, AddressOf OnOrderUpdate
     RemoveHandler myEngine_Base.OnOrderExitChanged, AddressOf OnOrderExitChange
     RemoveHandler myEngine_Base.OnOrderExpiryChange, AddressOf OnOrderExpiryChange
+    RemoveHandler myEngine_Base.OnDisconnect, AddressOf OnDisconnect
+    RemoveHandler myEngine_Base.OnNewOrderResultEvent, AddressOf OnNewOrderResult
+    RemoveHandler myEngine_Base.OnOrderClosedResultEvent, AddressOf OnOrderClosedResult
+    RemoveHandler myEngine_Base.OnTradeClosedResultEvent, AddressOf OnTradeClosedResult
+    RemoveHandler myEngine_Base.OnNewServerMessage, AddressOf OnNewServerMessages
+    RemoveHandler System.Windows.Forms.Application.ApplicationExit, AddressOf OnApplicationExit
   End Sub
 #End Region
 
@@ -307,7 +313,8 @@ Partial Public Class TradeClientConsole_base
   ''' </summary>
   Private Sub RefreshOpenOrders()
     If OrderGrid.Editor IsNot Nothing Then
-      ' An open editor is committed first, because the rows it belongs to are about to be removed.
+      ' An open editor is closed first, dropping its text, because the rows it belongs to are about
+      ' to be removed.
       OrderGrid.FinishEditing(True)
     End If
     Debug.WriteLine("RefreshOpenOrders() running on " + Threading.Thread.CurrentThread.Name)
@@ -315,14 +322,14 @@ Partial Public Class TradeClientConsole_base
     Try
       ResetOrderGrid()
       Dim SortedList As New OrderCollection
-      ' The engine's collection reference is read while its lock is held.
+      ' The engine's collection is read while its lock is held.
       SyncLock myEngine_Base.CurrentOpenOrders
         SortedList = myEngine_Base.CurrentOpenOrders
-      End SyncLock
 
-      For Each order As DictionaryEntry In SortedList
-        AddOrderToGrid(CType(order.Value, Order))
-      Next
+        For Each order As DictionaryEntry In SortedList
+          AddOrderToGrid(CType(order.Value, Order))
+        Next
+      End SyncLock
     Catch ex4 As Exception
       Debug.WriteLine(ex4.ToString)
       myEngine_Base.LogException(ex4, "No comment")

@@ -228,10 +228,12 @@ Partial Public Class TradeClientConsole_base
             sTwo = InputBox("Repeat New Password", "Change Password Verification")
             If PasswordAttempt = sTwo Then
                 Success = myEngine_Base.Session.TradeServiceProxy(5000).UpdateAccount(myEngine_Base.Session.Account.AccountID, PasswordAttempt, "")
+                If Not Success Then MsgBox("Unable to change Password now, please retry", MsgBoxStyle.OkOnly, "Change Password Failed")
             Else
                 MsgBox("Unable to verify New Password", MsgBoxStyle.OkOnly, "Change Password Failed")
             End If
         Catch ex As Exception
+            MsgBox("Unable to change Password now, please retry", MsgBoxStyle.OkOnly, "Change Password Failed")
 
         End Try
     End Sub
@@ -250,6 +252,8 @@ Partial Public Class TradeClientConsole_base
             Try
                 Process.Start("http://funding.broker.example/?cat=fund-cc&acc=" & myEngine_Base.Session.Account.AccountNo.ToString)
             Catch ex As Exception
+                MsgBox("Unable to open our funding page in your default browser. Please verify that you can browse to funding.broker.example and retry the operation.", _
+                  MsgBoxStyle.OKOnly, "Unable to open default browser")
             End Try
         Else
             Dim amount As Integer
@@ -516,6 +520,7 @@ Partial Public Class TradeClientConsole_base
         Catch ex As Exception
             Debug.WriteLine(ex.ToString)
         Finally
+            TradeHistoryChart.Repaint = True
             TradeHistoryChart.Cursor = System.Windows.Forms.Cursors.Default
         End Try
 

@@ -201,7 +201,7 @@ Partial Public Class TradeClientConsole_base
             ' tab is picked, so periodic refreshes never run behind another tab.
             Me.FXChart.StopChart() 'stop all chart periodrefreshes
             ' Tabs are matched by their caption text, not their index; any tab not listed is left
-            ' as it is. Exceptions from a refresh are caught and dropped.
+            ' as it is. Exceptions from a refresh are caught and logged.
             Select Case Me.myTabs.SelectedTab.Text
                 Case "Chart"
                     Me.FXChart.StartChart()
@@ -213,6 +213,7 @@ Partial Public Class TradeClientConsole_base
                     'nothing to do
             End Select
         Catch ex As Exception
+            myEngine_Base.LogException(ex, "No comment")
 
         End Try
     End Sub
@@ -316,6 +317,8 @@ Partial Public Class TradeClientConsole_base
                 .Tree.Show(0)
             End With
         Catch ex As Exception
+            myEngine_Base.LogException(ex, "No comment")
+            MsgBox("Unable to load the commission report now, please retry", , "Network Error")
 
         Finally
             Cursor = Cursors.Default

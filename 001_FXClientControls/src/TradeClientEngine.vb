@@ -163,7 +163,7 @@ Public Class TradeClientEngine
       Else
         If myPollerThread.IsAlive = False Then myPollerThread = New Thread(AddressOf ServerPoller)
       End If
-      myPollerThread.Name = "ServerPoller"
+      If myPollerThread.IsAlive = False Then myPollerThread.Name = "ServerPoller"
       If myPollerThread.IsAlive = False Then myPollerThread.Start()
     End SyncLock
   End Sub
@@ -306,7 +306,10 @@ Public Class TradeClientEngine
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.SetExpire(Session.Account.AccountID, orderID, newExpiry)
-      Dim currentOrder As Order = myCurrentOpenOrders.Item(orderID)
+      Dim currentOrder As Order
+      SyncLock myCurrentOpenOrders
+        currentOrder = myCurrentOpenOrders.Item(orderID)
+      End SyncLock
       SyncLock currentOrder
         If result.Expire <> currentOrder.Expire Then
           ' Expiry is kept in UTC locally and in the event.
@@ -332,7 +335,10 @@ Public Class TradeClientEngine
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Try
       Dim result As garletra.trade.Order = ws.SetExit(mySession.Account.AccountID, orderID, minExit, maxExit)
-      Dim currentOrder As Order = myCurrentOpenOrders.Item(orderID)
+      Dim currentOrder As Order
+      SyncLock myCurrentOpenOrders
+        currentOrder = myCurrentOpenOrders.Item(orderID)
+      End SyncLock
       ' Locking the order keeps readers who lock it from seeing the new MinExit paired with the
       ' old MaxExit.
       SyncLock currentOrder
@@ -501,7 +507,7 @@ Public Class TradeClientEngine
             action = "GetServerMessages"
             Debug.WriteLine("Getting Server Messages at " & Now)
             RefreshServerMessages()
-            If myServerMessages.Length > 0 Then
+            If Not myServerMessages Is Nothing AndAlso myServerMessages.Length > 0 Then
               Debug.WriteLine("Got new msgs from server, notifying client")
               RaiseEvent OnNewServerMessage(Me, New EventArgs)
             Else

@@ -42,9 +42,9 @@ Public Class Login
     Private Sub Login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ctlLink.Text = "Copyright © EvdeLix 2006 All Rights Reserved"
-        ' LinkArea takes a start index and a length, so only the 9 characters starting at index 12
-        ' of the text above are clickable; editing that text shifts which characters those are.
-        ctlLink.LinkArea = New System.Windows.Forms.LinkArea(12, 9)
+        ' LinkArea takes a start index and a length, so only the 7 characters starting at index 12
+        ' of the text above, the name, are clickable; editing that text shifts which characters those are.
+        ctlLink.LinkArea = New System.Windows.Forms.LinkArea(12, 7)
         ctlLink.Links.Item(0).LinkData = "www.evdelix.com"
 
         Try
@@ -83,7 +83,7 @@ Public Class Login
             txtUsername.Text = myEngine.Session.GetLoginInfo(FXClientControls.LoginInfoType.UserID)
             ' With the account number already filled in, focus goes to the password box so the
             ' user only has to type that.
-            txtPassword.Focus()
+            Me.ActiveControl = txtPassword
         Else
             chkRememberLogin.Checked = False
             txtUsername.Text = ""

@@ -22,8 +22,8 @@ Module Main
     Public OnDeveloperMachine As Boolean = False
     Public TradeSizeModePipValue As Boolean = True
 
-    Public DateMax As DateTime = DateTime.Parse("Feb 1,9000")
-    Public DateMin As DateTime = DateTime.Parse("Feb 1, 1000")
+    Public DateMax As DateTime = DateTime.Parse("Feb 1,9000", Globalization.CultureInfo.InvariantCulture)
+    Public DateMin As DateTime = DateTime.Parse("Feb 1, 1000", Globalization.CultureInfo.InvariantCulture)
 
     <STAThread()> _
     Sub main(ByVal cmdArgs() As String)
@@ -104,7 +104,7 @@ Module Main
     ''' </summary>
     Public Sub Application_ThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
         Try
-            FXClientControls.Main.LogExceptionInfo(e.Exception, "AppDomain Unhandled exception")
+            FXClientControls.Main.LogExceptionInfo(e.Exception, "Application ThreadException")
         Catch ex As Exception
             FXClientControls.Main.LogExceptionInfo(ex, "AppThreadException")
         Finally

@@ -164,6 +164,11 @@ Partial Public Class TradeClientConsole
       RemoveHandler myEngine.OnOrderUpdate, AddressOf OnOrderUpdate
       RemoveHandler myEngine.OnOrderExitChanged, AddressOf Me.OnOrderExitChange
       RemoveHandler myEngine.OnOrderExpiryChange, AddressOf OnOrderExpiryChange
+      RemoveHandler myEngine.OnDisconnect, AddressOf Me.OnDisconnect
+      RemoveHandler myEngine.OnNewOrderResultEvent, AddressOf Me.OnNewOrderResult
+      RemoveHandler myEngine.OnOrderClosedResultEvent, AddressOf Me.OnOrderClosedResult
+      RemoveHandler myEngine.OnTradeClosedResultEvent, AddressOf Me.OnTradeClosedResult
+      RemoveHandler System.Windows.Forms.Application.ApplicationExit, AddressOf Me.OnApplicationExit
 
     End If
   End Sub
@@ -364,10 +369,10 @@ Partial Public Class TradeClientConsole
       ' pair whose Value is the Order added to the grid.
       SyncLock myEngine.CurrentOpenOrders
         newList = myEngine.CurrentOpenOrders
+        For Each order As DictionaryEntry In newList
+          AddOrderToGrid(DirectCast(order.Value, FXClientControls.Order))
+        Next
       End SyncLock
-      For Each order As DictionaryEntry In newList
-        AddOrderToGrid(DirectCast(order.Value, FXClientControls.Order))
-      Next
     Catch ex As Exception
       System.Diagnostics.Debug.WriteLine(ex.ToString)
       myEngine.LogException(ex, "No comment")
@@ -787,11 +792,13 @@ Partial Public Class TradeClientConsole
         ' On a match, the account ID and new password are sent through the session's service
         ' proxy, created with the argument 5000.
         bOK = myEngine.Session.TradeServiceProxy(5000).UpdateAccount(myEngine.Session.Account.AccountID, sPwd, "")
+        If Not bOK Then MsgBox("Unable to change Password now, please retry", MsgBoxStyle.OKOnly, "Change Password Failed")
       Else
         MsgBox("Unable to verify New Password", MsgBoxStyle.OKOnly, "Change Password Failed")
       End If
 
     Catch ex As Exception
+      MsgBox("Unable to change Password now, please retry", MsgBoxStyle.OKOnly, "Change Password Failed")
 
     End Try
   End Sub
@@ -1036,6 +1043,7 @@ Partial Public Class TradeClientConsole
       ' Errors only go to debug output; Finally still resets the cursor.
       System.Diagnostics.Debug.WriteLine(ex.ToString)
     Finally
+      TradeHistoryChart.Repaint = True
       TradeHistoryChart.Cursor = Cursors.Default
     End Try
 
@@ -1223,7 +1231,7 @@ Partial Public Class TradeClientConsole
   Public Sub OnApplicationExit(ByVal sender As Object, ByVal e As System.EventArgs)
     Try
       ' SetOffline also runs when the application exits, so the session is logged out even
-      ' without OnForm_Closing; after a normal close both paths run.
+      ' without OnForm_Closing; a normal close detaches this handler.
       SetOffline("OnApplicationExit")
     Finally
 
@@ -1262,6 +1270,7 @@ Partial Public Class TradeClientConsole
     ' The ticker box is resized to its text's measured width plus 10 pixels on every tick, so
     ' changing txtTicker.Text needs no other adjustment.
     Me.txtTicker.Width = CInt(g.MeasureString(txtTicker.Text, Me.txtTicker.Font).Width) + 10
+    g.Dispose()
 
     ' current ticker position
     Static myTimTickerX As Integer = Me.panTicker.Width + 1

@@ -24,6 +24,8 @@ Public Class ConsoleJobTests
                 Assert.True(panel.TradingEnabled)
                 Dim first As String = form.Text
                 Assert.True(Client.WaitFor(Function() form.Text <> first))
+                ' Starting the running poller again changes nothing.
+                engine.StartPoller()
                 engine.StopPoller()
             End Using
         End Using
@@ -203,6 +205,10 @@ Public Class ConsoleJobTests
                 Client.Find(Of ButtonFXFlat)(form, "btnMainBottomRight").PerformClick()
                 Assert.Equal(2, dialogs.Captions.Count)
                 engine.StopPoller()
+                ' A change the server does not take is reported.
+                engine.Session.Logout()
+                Client.Find(Of ButtonFXFlat)(form, "btnMainBottomRight").PerformClick()
+                Assert.Equal("Change Password Failed", dialogs.Captions.Last)
             End Using
             Assert.Equal(PlatformLoginResult.TradeEngineFound, engine.Session.LoginToTradePlatform(1, "1001", "secret9", "EvdeLix", "1.0"))
         End Using
@@ -246,6 +252,8 @@ Public Class ConsoleJobTests
             dialogs.Button = "Yes"
             form.Close()
             Assert.False(form.Visible)
+            ' A closed console leaves none of its handlers with the engine.
+            Assert.Null(GetType(TradeClientEngine).GetField("OnDisconnectEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(engine))
             Assert.Equal(LoginResult.OK, Client.LoggedIn("1001", "demo1").Session.ClientSession.LoginStatus)
             Assert.Equal(2, dialogs.Captions.Count)
         End Using

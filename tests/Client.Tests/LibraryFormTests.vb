@@ -49,6 +49,13 @@ Public Class LibraryFormTests
                 Client.Find(Of ButtonFXFlat)(form, "btnBottomRight").PerformClick()
                 Assert.Equal("Command failed", dialogs.Captions.Last)
                 engine.StopPoller()
+                ' A password change the server does not take is reported.
+                engine.Session.Logout()
+                Client.Find(Of ButtonFXFlat)(form, "btnTopRight").PerformClick()
+                Assert.Equal("Change Password Failed", dialogs.Captions.Last)
+                ' A closed console leaves none of its handlers with the engine.
+                form.Close()
+                Assert.Null(GetType(TradeClientEngine).GetField("OnDisconnectEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(engine))
             End Using
         End Using
     End Sub
@@ -89,6 +96,12 @@ Public Class LibraryFormTests
                 Dim ticker As Ticker = Client.Find(Of Ticker)(form, "myTicker")
                 Assert.True(Client.WaitFor(Function() ticker.Messages.Count = 1))
                 Assert.Equal("Welcome", CType(ticker.Messages.GetByIndex(0), TickerMessage).Title)
+                ' Each rebuild lets go of the message labels of the one before.
+                Dim panel As Control = Client.Find(Of Control)(ticker, "TickerPanel")
+                Assert.True(Client.WaitFor(Function() panel.Controls.Cast(Of Control).Any(Function(c) TypeOf c.Tag Is TickerMessage)))
+                Dim shown As Control = panel.Controls.Cast(Of Control).First(Function(c) TypeOf c.Tag Is TickerMessage)
+                GetType(Ticker).GetMethod("RebuildTickerContent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ticker, Nothing)
+                Assert.True(shown.IsDisposed)
                 Client.Raise(Client.Find(Of Control)(ticker, "lblClose"), "OnClick")
                 engine.StopPoller()
             End Using
@@ -98,6 +111,46 @@ Public Class LibraryFormTests
                 Assert.Equal(New Object() {2}, fresh.Messages.Keys.Cast(Of Object).ToArray)
             End Using
             IO.File.Delete("Client.dat")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TradePanelStaysLockedAfterAClickAndOnABadPrice()
+        Using host As New Form, panel As New CCYTradeControl
+            host.Controls.Add(panel)
+            host.Show()
+            Dim sizes As New List(Of Integer)
+            AddHandler panel.BuyClick, Sub(sender As Object, e As TradeClickEventArgs) sizes.Add(e.Size)
+            Dim buy As Control = Client.Find(Of Control)(panel, "BuyBtn")
+            panel.PipValues(12345, 12348)
+            Client.Raise(buy, "OnClick")
+            ' A quote during the lockout after the click leaves the buttons off, and so does the
+            ' lockout's end while trading is suspended.
+            panel.PipValues(12346, 12349)
+            Assert.False(buy.Enabled)
+            panel.PipValues(12346, 12349, False)
+            GetType(CCYTradeControl).GetMethod("tmrTradeButtonEnabler_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(panel, {Nothing, EventArgs.Empty})
+            Assert.False(buy.Enabled)
+            ' A malformed price turns trading off; after the next good one a click trades the
+            ' size shown.
+            panel.PipValues(12346, 12349)
+            Assert.True(buy.Enabled)
+            panel.PipValues(5, 12349)
+            Assert.False(buy.Enabled)
+            panel.PipValues(12346, 12349)
+            Client.Raise(buy, "OnClick")
+            Assert.Equal(sizes(0), sizes(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PanelRaisesItsPaintEvent()
+        Using host As New Form, panel As New PanelFX
+            Dim painted As Boolean = False
+            AddHandler panel.Paint, Sub(sender As Object, e As PaintEventArgs) painted = True
+            host.Controls.Add(panel)
+            host.Show()
+            Assert.True(Client.WaitFor(Function() painted))
         End Using
     End Sub
 
@@ -124,5 +177,6 @@ Public Class LibraryFormTests
         Assert.Equal("", again.Password)
         Assert.True(again.StoreUser)
         Assert.False(again.StorePassword)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(key).GetValue("Password"))
     End Sub
 End Class

@@ -25,13 +25,21 @@ Public Class LoginFormTests
 End Class
 
 Public Class StartTests
-    <Fact>
-    Public Sub ClientStartsWithItsDailyLogsAndWaitsAtTheLogin()
+    ''' <summary>
+    ''' Also under a culture whose month names are not English and whose calendar is not the
+    ''' Gregorian one; the logs are named by the date in that calendar.
+    ''' </summary>
+    <Theory>
+    <InlineData("")>
+    <InlineData("ar-SA")>
+    Public Sub ClientStartsWithItsDailyLogsAndWaitsAtTheLogin(ByVal culture As String)
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, "evdelix-" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(folder)
         Dim exe As String = IO.Path.Combine(TestServer.RepoRoot, "003_EvdeLix", "src", "bin", "Debug", "net48", "EvdeLix.exe")
-        Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = folder})
-            Dim today As String = IO.Path.Combine(folder, "Logs", Date.Now.ToString("yyyyMMdd"))
+        Dim start As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = folder}
+        If culture <> "" Then start.EnvironmentVariables("LC_ALL") = culture.Replace("-", "_") & ".UTF-8"
+        Using program As Process = Process.Start(start)
+            Dim today As String = IO.Path.Combine(folder, "Logs", Date.Now.ToString("yyyyMMdd", If(culture = "", Globalization.CultureInfo.CurrentCulture, New Globalization.CultureInfo(culture))))
             Assert.True(Client.WaitFor(Function() IO.File.Exists(today & "EvdeLix_default.log") AndAlso IO.File.Exists(today & "EvdeLixFX_default.log")))
             Threading.Thread.Sleep(2000)
             Assert.False(program.HasExited)

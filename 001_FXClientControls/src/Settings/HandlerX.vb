@@ -35,11 +35,10 @@ Public Class HandlerX
                 serverKey.SetValue("Root.3", "203.0.113.113")
                 serverKey.SetValue("Root.4", "primary.example")
                 serverKey.SetValue("Root.5", "secondary.example")
-                ' Both deletions share one Try, and DeleteSubKeyTree throws when the subkey does
-                ' not exist, so a missing User key ends the block before File is deleted.
+                ' Both deletions share one Try; a subkey that does not exist is passed over.
                 If flush Then
-                    regKey.DeleteSubKeyTree("User")
-                    regKey.DeleteSubKeyTree("File")
+                    regKey.DeleteSubKeyTree("User", False)
+                    regKey.DeleteSubKeyTree("File", False)
                 End If
             Catch
             Finally
@@ -47,7 +46,7 @@ Public Class HandlerX
             End Try
         Catch
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
     End Sub
 
@@ -71,7 +70,7 @@ Public Class HandlerX
         Catch ex As Exception
             result = DefValue
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
         Return result
     End Function
@@ -93,7 +92,7 @@ Public Class HandlerX
         Catch ex As Exception
             result = DefValue
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
         Return result
     End Function
@@ -113,7 +112,7 @@ Public Class HandlerX
             regKey.SetValue(ValueName, Value)
         Catch ex As Exception
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
     End Sub
 
@@ -132,7 +131,7 @@ Public Class HandlerX
             regKey.SetValue(ValueName, Value)
         Catch ex As Exception
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
     End Sub
 
@@ -164,6 +163,7 @@ Public Class HandlerX
         Try
             regKey = Registry.CurrentUser.OpenSubKey(RootKey & "\File")
             result = regKey.GetValueNames()
+            regKey.Close()
         Catch ex As Exception
             If Not regKey Is Nothing Then regKey.Close()
         End Try
@@ -181,7 +181,7 @@ Public Class HandlerX
             regKey.SetValue(valName.ToString(), val)
         Catch ex As Exception
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
     End Sub
 
@@ -215,7 +215,7 @@ Public Class HandlerX
         Catch ex As Exception
             result = " "
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
         Return result
     End Function
@@ -231,7 +231,7 @@ Public Class HandlerX
             regKey.SetValue(role.ToString() & "." & no.ToString(), host)
         Catch ex As Exception
         Finally
-            regKey.Close()
+            If Not regKey Is Nothing Then regKey.Close()
         End Try
     End Sub
 
@@ -241,7 +241,8 @@ Public Class HandlerX
     ''' </summary>
     Public Function ServerNames() As String()
         Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey(RootKey & "\Server")
-        Return regKey.GetValueNames()
+        ServerNames = regKey.GetValueNames()
+        regKey.Close()
     End Function
 
     Private Enum SubKeys As Integer
