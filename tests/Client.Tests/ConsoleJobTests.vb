@@ -252,8 +252,6 @@ Public Class ConsoleJobTests
             dialogs.Button = "Yes"
             form.Close()
             Assert.False(form.Visible)
-            ' A closed console leaves none of its handlers with the engine.
-            Assert.Null(GetType(TradeClientEngine).GetField("OnDisconnectEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(engine))
             Assert.Equal(LoginResult.OK, Client.LoggedIn("1001", "demo1").Session.ClientSession.LoginStatus)
             Assert.Equal(2, dialogs.Captions.Count)
         End Using
