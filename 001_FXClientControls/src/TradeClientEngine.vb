@@ -163,8 +163,10 @@ Public Class TradeClientEngine
       Else
         If myPollerThread.IsAlive = False Then myPollerThread = New Thread(AddressOf ServerPoller)
       End If
-      If myPollerThread.IsAlive = False Then myPollerThread.Name = "ServerPoller"
-      If myPollerThread.IsAlive = False Then myPollerThread.Start()
+      If myPollerThread.IsAlive = False Then
+        myPollerThread.Name = "ServerPoller"
+        myPollerThread.Start()
+      End If
     End SyncLock
   End Sub
   ''' <summary>
