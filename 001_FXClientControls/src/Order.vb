@@ -1,4 +1,4 @@
-Imports look = FXClientControls.garletra.trade
+Imports web = FXClientControls.garletra.trade
 
 ''' <summary>
 ''' Client view of one trade: fixed entry data comes from the web order, and while the order is
@@ -121,7 +121,7 @@ Public Class Order
     ''' status, SyncWithWebOrder then copies the remaining fields, and the quote is attached
     ''' last.
     ''' </summary>
-    Public Sub New(ByVal q As TradeQuote, ByVal webOrder As look.Order)
+    Public Sub New(ByVal q As TradeQuote, ByVal webOrder As web.Order)
         Me.New(CType(webOrder.BS, TradeOrderType), webOrder.Size, webOrder.CCY, webOrder.OpenPips, CType(webOrder.Status, TradeOrderStatus))
         Debug.WriteLine("Creating Order ")
         ' Must run after the chained constructor so that the web order's ID and times replace
@@ -137,7 +137,7 @@ Public Class Order
     ''' alone; closing is done by CloseOrder. Times are converted to UTC, which leaves a value
     ''' already of Utc kind unchanged.
     ''' </summary>
-    Public Sub SyncWithWebOrder(ByVal webOrder As look.Order)
+    Public Sub SyncWithWebOrder(ByVal webOrder As web.Order)
         With webOrder
             myOrderID = .OrderID
             myOpenDT = .OpenDT.ToUniversalTime
@@ -382,7 +382,7 @@ Public Class Order
     '============================================================
     ' Methods
     '============================================================
-    Public Sub CloseOrder(ByVal webOrder As look.Order)
+    Public Sub CloseOrder(ByVal webOrder As web.Order)
         ' Acts only on the first call; once the order is Closed, later calls change nothing.
         ' The existing close reason is kept when the web order reports ErrUnknown.
         With webOrder
@@ -392,7 +392,7 @@ Public Class Order
                 myCloseDT = .CloseDT.ToUniversalTime
                 myProfitLoss = .Result
                 myResult = .Result
-                If .CloseReason <> look.FXOrderCloseReason.ErrUnknown Then
+                If .CloseReason <> web.FXOrderCloseReason.ErrUnknown Then
                     myCloseReason = CType(.CloseReason, TradeOrderCloseReason)
                 End If
             End If

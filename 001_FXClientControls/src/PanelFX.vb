@@ -8,8 +8,8 @@ Public Class PanelFX
     ''' <summary>
     ''' Border colour, black until BorderColor is set.
     ''' </summary>
-    Private myBDC As Color = Color.Black
-    Private myBC As Color = Color.White
+    Private myBorderColor As Color = Color.Black
+    Private myBackColor As Color = Color.White
 
     Public Property BackgroundColor() As System.Drawing.Color
 
@@ -26,23 +26,23 @@ Public Class PanelFX
             Return MyBase.BackColor
         End Get
         Set(ByVal value As Color)
-            ' The colour is kept in myBC so that OnPaint can reapply it after drawing the
+            ' The colour is kept in myBackColor so that OnPaint can reapply it after drawing the
             ' border.
-            myBC = value
+            myBackColor = value
             MyBase.BackColor = value
         End Set
     End Property
 
     Public Property BorderColor() As System.Drawing.Color
         Get
-            Return myBDC
+            Return myBorderColor
         End Get
         Set(ByVal value As System.Drawing.Color)
-            myBDC = value
+            myBorderColor = value
             ' Draws at once on a new Graphics so the change shows before the next paint;
-            ' OnPaint redraws the border from myBDC after that.
+            ' OnPaint redraws the border from myBorderColor after that.
             Using g As Graphics = Me.CreateGraphics
-                ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
+                ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBorderColor, ButtonBorderStyle.Solid)
             End Using
 
         End Set
@@ -50,8 +50,8 @@ Public Class PanelFX
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim g As Graphics = e.Graphics
-        ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBDC, ButtonBorderStyle.Solid)
-        Me.BackColor = myBC
+        ControlPaint.DrawBorder(g, Me.DisplayRectangle, myBorderColor, ButtonBorderStyle.Solid)
+        Me.BackColor = myBackColor
         MyBase.OnPaint(e)
     End Sub
 

@@ -1,4 +1,4 @@
-Imports look = FXClientControls.garletra.trade
+Imports web = FXClientControls.garletra.trade
 
 ''' <summary>
 ''' User control that holds the login and trade service proxies and announces connection and login
@@ -15,7 +15,7 @@ Public Class SessionControl
     ''' Both proxies are declared without initialisation, so they are Nothing until assigned.
     ''' </summary>
     Dim myLoginService As garletra.login.Login
-    Dim myTradeService As look.TradeService
+    Dim myTradeService As web.TradeService
 
     Public Sub New()
 

@@ -7,13 +7,13 @@ Imports System.Threading
 ''' </summary>
 Public Class Ticker
 
-    Private mySyncList As New SortedList
+    Private myMessageListStore As New SortedList
     ''' <summary>
     ''' All access goes through this synchronized wrapper. Multi-step operations such as
     ''' clear-and-reload or index loops also lock its SyncRoot, so the rebuild never sees a
     ''' half-changed list.
     ''' </summary>
-    Private myMessageList As SortedList = SortedList.Synchronized(mySyncList)
+    Private myMessageList As SortedList = SortedList.Synchronized(myMessageListStore)
     ''' <summary>
     ''' Set by the looping thread once a pass has labels to scroll. It is cleared by
     ''' MoveTickerContent when the last label has scrolled off or a step fails, which ends the
@@ -33,12 +33,12 @@ Public Class Ticker
     Private mySpeed As Integer = 10
     Private myXSteps As Integer = -1
     Private myMessageXSpace As Integer = 10
-    Private mySyncedList2 As New SortedList
+    Private myMessagesToHideStore As New SortedList
     ''' <summary>
     ''' Maps MessageID to the message's FinalizeDT. AddMessage rejects IDs found here, and the
     ''' FinalizeDT is used to drop entries that have expired when the list is saved.
     ''' </summary>
-    Private myMessagesToHide As SortedList = SortedList.Synchronized(mySyncedList2)
+    Private myMessagesToHide As SortedList = SortedList.Synchronized(myMessagesToHideStore)
     ''' <summary>
     ''' The delegates are bound once so the looping thread can pass them to Invoke, which runs
     ''' them on the UI thread that owns the panel.

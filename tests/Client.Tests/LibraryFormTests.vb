@@ -156,7 +156,7 @@ Public Class LibraryFormTests
 
     <Fact>
     Public Sub RegistrySettingsReadBackWhatWasWritten()
-        Dim settings As New HandlerX(True)
+        Dim settings As New RegistryHandler(True)
         Assert.Equal("primary.example", settings.GetServerValue(ServerKeys.Root, 4))
         Assert.Equal("", settings.GetServerValue(ServerKeys.QuoteFeed, 1))
         Dim name As String = "Left" & Guid.NewGuid.ToString("N")
@@ -164,7 +164,7 @@ Public Class LibraryFormTests
         settings.SetValue("Window", name, 120)
         Assert.Equal(120, settings.GetValue("Window", name, 0))
         settings.SetUserValue(UserKeys.AccountNo, "1001")
-        Assert.Equal("1001", New HandlerX().GetUserValue(UserKeys.AccountNo))
+        Assert.Equal("1001", New RegistryHandler().GetUserValue(UserKeys.AccountNo))
 
         Dim key As String = "SOFTWARE\EvdeLixTests\" & Guid.NewGuid.ToString("N")
         Dim login As New StoredUserLoginInfo(key)

@@ -4,7 +4,7 @@ Namespace Settings
 ''' <summary>
 ''' Reads and writes the application's settings under the current user's registry key.
 ''' </summary>
-Public Class HandlerX
+Public Class RegistryHandler
 
     ''' <summary>
     ''' Every method builds its registry path from this constant under HKEY_CURRENT_USER, so
