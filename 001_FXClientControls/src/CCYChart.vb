@@ -459,9 +459,7 @@ Public Class CCYChart
     ''' as later and every index receives a label.
     ''' </summary>
     Private Function GetNextLabelDT(ByVal currDT As DateTime) As DateTime
-        Dim tspan As TimeSpan
-        Dim nextMinute, nextDate As DateTime
-        Dim nextDOW As DayOfWeek
+        Dim nextMinute As DateTime
         Select Case myChartRes
             Case ChartQuoteResolution.Hour
                 ' Adds the seconds left until the next multiple of ten minutes. At 14:37:25 the
@@ -477,7 +475,6 @@ Public Class CCYChart
                 ' the current hour began: 14:01:00 becomes 16:00:00.
                 GetNextLabelDT = nextMinute.AddMinutes(60 * 2 - nextMinute.Minute)
             Case ChartQuoteResolution.Week
-                nextDate = currDT.Date
                 ' Gives midnight of the next weekday. Friday, Saturday and Sunday all map to the
                 ' following Monday (+3, +2 and +1 days), and other days map to the next day.
                 Select Case currDT.DayOfWeek
@@ -676,14 +673,14 @@ Public Class CCYChart
         End Try
     End Sub
     ''' <summary>
-    ''' Passing -1 (Timeout.Infinite) as both the due time and the period disables the timer without
+    ''' Passing Timeout.Infinite as both the due time and the period disables the timer without
     ''' disposing it, so StartChart or any new selection can re-arm it. A callback that is already
     ''' running can still post one more refresh.
     ''' </summary>
     Public Sub StopChart()
         Try
             If Not myTimer Is Nothing Then
-                myTimer.Change(-1, -1)
+                myTimer.Change(Timeout.Infinite, Timeout.Infinite)
             End If
         Catch ex As Exception
         End Try
@@ -695,7 +692,6 @@ Public Class CCYChart
     ''' timer.
     ''' </summary>
     Private Sub CCYChart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim path As String = Environment.CurrentDirectory & "\Logs\{yyyy}{mm}{dd}ChartControl"
 
         optEURUSD.Checked = True
         optHour.Checked = True
@@ -987,7 +983,7 @@ Public Class CCYChart
     Private Sub btnAvg120_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ChangeAverage(MovingAverageSize.Secs120)
     End Sub
-    Private Sub btnAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTrades.Click
+    Private Sub btnTrades_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTrades.Click
 
     End Sub
     Private Sub myChart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles myChart.Load
@@ -1090,7 +1086,7 @@ Public Class CCYChart
         End If
     End Sub
 
-    Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panPeriods.Paint
+    Private Sub panPeriods_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panPeriods.Paint
 
     End Sub
 

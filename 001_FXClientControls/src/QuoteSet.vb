@@ -69,25 +69,25 @@ Public Class TradeQuote
     End Function
 
     ''' <summary>
-    ''' Exact, case-sensitive match on the six-letter code; it returns the literal numbers 0 to
-    ''' 9 rather than values read from CCYID, and -1 for anything else, including Nothing.
+    ''' Exact, case-sensitive match on the six-letter code; it returns the matching CCYID value,
+    ''' and -1 for anything else, including Nothing.
     ''' </summary>
     Public Shared Function CCYIDFromName(ByVal ccyName As String) As Integer
-        Dim ccyID As Integer = -1
+        Dim id As Integer = -1
 
         Select Case ccyName
-            Case "EURUSD" : ccyID = 0
-            Case "GBPUSD" : ccyID = 1
-            Case "USDJPY" : ccyID = 2
-            Case "USDCHF" : ccyID = 3
-            Case "GBPJPY" : ccyID = 4
-            Case "GBPCHF" : ccyID = 5
-            Case "EURGBP" : ccyID = 6
-            Case "EURCHF" : ccyID = 7
-            Case "EURJPY" : ccyID = 8
-            Case "CHFJPY" : ccyID = 9
+            Case "EURUSD" : id = CInt(CCYID.EURUSD)
+            Case "GBPUSD" : id = CInt(CCYID.GBPUSD)
+            Case "USDJPY" : id = CInt(CCYID.USDJPY)
+            Case "USDCHF" : id = CInt(CCYID.USDCHF)
+            Case "GBPJPY" : id = CInt(CCYID.GBPJPY)
+            Case "GBPCHF" : id = CInt(CCYID.GBPCHF)
+            Case "EURGBP" : id = CInt(CCYID.EURGBP)
+            Case "EURCHF" : id = CInt(CCYID.EURCHF)
+            Case "EURJPY" : id = CInt(CCYID.EURJPY)
+            Case "CHFJPY" : id = CInt(CCYID.CHFJPY)
         End Select
-        Return ccyID
+        Return id
     End Function
 
 
@@ -206,8 +206,7 @@ Public Class QuoteSet
     Public Sub New()
         Dim i As Integer
         For i = 0 To CCYCount
-            Dim newQ As New TradeQuote(i)
-            myQuotes(i) = newQ
+            myQuotes(i) = New TradeQuote(i)
         Next
     End Sub
 

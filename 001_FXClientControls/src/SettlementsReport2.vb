@@ -12,7 +12,7 @@ Public Class SettlementsReport2
     ''' Holds the last fetched items; RefreshReport gets them as a parameter instead of reading this
     ''' field.
     ''' </summary>
-    Private itms() As garletra.trade.SettlementsReportItem
+    Private items() As garletra.trade.SettlementsReportItem
 #End Region
 
 #Region " Methods "
@@ -26,8 +26,8 @@ Public Class SettlementsReport2
 
     Public Sub LoadData(ByVal baseEngine As TradeClientEngine)
         myEngine = baseEngine
-        itms = myEngine.Session.TradeServiceProxy(5000).GetSettlementsReportItems(myEngine.Session.Account.AccountID)
-        RefreshReport(itms)
+        items = myEngine.Session.TradeServiceProxy(5000).GetSettlementsReportItems(myEngine.Session.Account.AccountID)
+        RefreshReport(items)
     End Sub
 
     ''' <summary>
@@ -74,15 +74,13 @@ Public Class SettlementsReport2
         ' Grab the page settings so that we can modify them to look the way
         ' that we want them to look.
         Dim printDoc As System.Drawing.Printing.PrintDocument = grdSettlements.PrintParameters.PrintDocument
-        Dim headerTemplate As String
         Dim title As String = "Settlements"
         With printDoc.DefaultPageSettings
         End With
 
         If header.Length < 1 Then
             title = "Settlements for Account " & myEngine.Session.Account.AccountNo
-            headerTemplate = DateTime.UtcNow.ToLongDateString & vbTab & DateTime.UtcNow.ToLongTimeString & vbTab & "Page {0} of {1}"
-            header = headerTemplate
+            header = DateTime.UtcNow.ToLongDateString & vbTab & DateTime.UtcNow.ToLongTimeString & vbTab & "Page {0} of {1}"
         End If
         ' Set up the grid to print to look the way that you want it to.
         With grdSettlements.PrintParameters

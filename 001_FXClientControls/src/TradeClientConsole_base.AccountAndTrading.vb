@@ -30,7 +30,7 @@ Partial Public Class TradeClientConsole_base
         Finally
             ' Runs whether or not the server call failed: it flags the orders for a refresh and
             ' moves the selection to cell (1,1).
-            myIWhantMyOrdersRefreshed = True
+            myIWantMyOrdersRefreshed = True
             OrderGrid.Select(1, 1)
         End Try
     End Sub
@@ -64,7 +64,7 @@ Partial Public Class TradeClientConsole_base
         Catch ex As Exception
             myEngine_Base.LogException(ex, "OrderGridKeyUp")
         Finally
-            myIWhantMyOrdersRefreshed = True
+            myIWantMyOrdersRefreshed = True
             OrderGrid.Select(1, 1)
         End Try
 
@@ -192,7 +192,7 @@ Partial Public Class TradeClientConsole_base
             TradeControl3.Enabled = True
             TradeControl4.Enabled = True
             OrderGrid.Enabled = True
-            myIWhantMyOrdersRefreshed = True
+            myIWantMyOrdersRefreshed = True
             myEngine_Base.Session.IsOnline = True
             myEngine_Base.StartPoller()
         Catch ex As Exception
@@ -218,15 +218,15 @@ Partial Public Class TradeClientConsole_base
     Protected Overridable Sub OnbtnTopRight_Click(ByVal e As System.EventArgs)
         Try
 
-            Dim sTwo, PasswordAttempt As String
+            Dim repeatedPassword, PasswordAttempt As String
             Dim Success As Boolean = False
 
             PasswordAttempt = InputBox("New Password", "Change Password")
             If Len(PasswordAttempt & "") < 1 Then
                 Exit Sub
             End If
-            sTwo = InputBox("Repeat New Password", "Change Password Verification")
-            If PasswordAttempt = sTwo Then
+            repeatedPassword = InputBox("Repeat New Password", "Change Password Verification")
+            If PasswordAttempt = repeatedPassword Then
                 Success = myEngine_Base.Session.TradeServiceProxy(5000).UpdateAccount(myEngine_Base.Session.Account.AccountID, PasswordAttempt, "")
                 If Not Success Then MsgBox("Unable to change Password now, please retry", MsgBoxStyle.OkOnly, "Change Password Failed")
             Else
@@ -460,10 +460,10 @@ Partial Public Class TradeClientConsole_base
     Private Sub RefreshTradeHistoryChart()
         Try
 
-            Dim TS As FXClientControls.garletra.trade.TradeService
-            Dim TH As FXClientControls.garletra.trade.TradeHistoryPoint()
-            TS = myEngine_Base.Session.TradeServiceProxy(5000)
-            TH = TS.GetTradeHistory(myEngine_Base.Session.Account.AccountID)
+            Dim ws As FXClientControls.garletra.trade.TradeService
+            Dim history As FXClientControls.garletra.trade.TradeHistoryPoint()
+            ws = myEngine_Base.Session.TradeServiceProxy(5000)
+            history = ws.GetTradeHistory(myEngine_Base.Session.Account.AccountID)
             Dim myAxis As C1.Win.C1Chart.Axis
             Dim mySeries As C1.Win.C1Chart.ChartDataSeries
             Dim myTradeHistoryPoint As FXClientControls.garletra.trade.TradeHistoryPoint
@@ -476,7 +476,7 @@ Partial Public Class TradeClientConsole_base
                 myAxis = TradeHistoryChart.ChartArea.AxisY
                 With myAxis
                     .Thickness = 1
-                    .AnnoFormat = CType(0, C1.Win.C1Chart.FormatEnum)
+                    .AnnoFormat = C1.Win.C1Chart.FormatEnum.NumericGeneral
                     .AnnoFormatString = "####0"
                     .GridMajor.Color = Color.DarkGray
                     .GridMajor.Pattern = C1.Win.C1Chart.LinePatternEnum.Solid
@@ -489,12 +489,12 @@ Partial Public Class TradeClientConsole_base
 
                 mySeries.X.Clear()
                 mySeries.Y.Clear()
-                mySeries.X.Length = TH.Length
-                mySeries.Y.Length = TH.Length
+                mySeries.X.Length = history.Length
+                mySeries.Y.Length = history.Length
 
                 Dim i As Integer
-                For i = 0 To TH.GetUpperBound(0)
-                    myTradeHistoryPoint = TH(i)
+                For i = 0 To history.GetUpperBound(0)
+                    myTradeHistoryPoint = history(i)
                     With myTradeHistoryPoint
                         Try
                             ' A failure on one point is logged, and the loop goes on with the next
@@ -583,7 +583,7 @@ Partial Public Class TradeClientConsole_base
         Debug.WriteLine("Expiry for " & orderid.ToString & " confirmed to " & newExpiry.ToString)
     End Sub
 
-#Region "IQuoteConsole Interface"
+#Region "IClientEngineConsole Interface"
 
     ''' <summary>
     ''' Engine callbacks can arrive off the UI thread. BeginInvoke queues UpdateOrders on the form's

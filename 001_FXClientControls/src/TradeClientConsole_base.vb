@@ -21,7 +21,7 @@ Partial Public Class TradeClientConsole_base
     Private myIsOnlineLock As New System.Threading.ReaderWriterLock
     Private myInHelpmode As Boolean = False
     Private myTradeControls As New Collection
-    Private myIWhantMyOrdersRefreshed As Boolean = False
+    Private myIWantMyOrdersRefreshed As Boolean = False
 #End Region
 
 #Region "Constants"
