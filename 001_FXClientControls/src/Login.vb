@@ -6,15 +6,6 @@ Imports System.Threading
 
 #Region " NewOrderEventArgs Class"
 
-''' <summary>
-''' Collects an account and password, saves them with the session's remember flags, and signs in
-''' to the trading platform and then, when a trade engine is found, to that engine. InitForm
-''' must run first, since it stores the shared TradeClientEngine whose Session every later step
-''' reads. PrepForm fills the fields from the saved login info. btnLogin_Click saves the
-''' entries, calls LoginToTradePlatform and branches on the result, handing off to RetryLogin
-''' when the user asks to retry an unreachable sign-in server. The event argument classes carry
-''' their data as public fields.
-''' </summary>
 Public Class NewOrderEventArgs
 	Inherits EventArgs
 	Public NewOrder As garletra.trade.Order
@@ -73,7 +64,7 @@ End Class
 Public Class OrderExpiryChangeEventArgs
 	Inherits EventArgs
 	Public OrderID As Integer
-	Public NewExpriy As DateTime
+	Public NewExpiry As DateTime
 End Class
 
 #End Region
@@ -116,6 +107,14 @@ End Class
 
 #End Region
 
+''' <summary>
+''' Collects an account and password, saves them with the session's remember flags, and signs in
+''' to the trading platform and then, when a trade engine is found, to that engine. InitForm
+''' must run first, since it stores the shared TradeClientEngine whose Session every later step
+''' reads. PrepForm fills the fields from the saved login info. btnLogin_Click saves the
+''' entries, calls LoginToTradePlatform and branches on the result, handing off to RetryLogin
+''' when the user asks to retry an unreachable sign-in server.
+''' </summary>
 Partial Public Class Login_base
 
 	Public Delegate Sub AddStatusTextDelegate(ByVal [text] As String)
@@ -207,10 +206,10 @@ Partial Public Class Login_base
 		Select Case plr
 			Case PlatformLoginResult.TradeEngineFound
 				myEngine.Session.LoginToTradeEngine(False)
-				Dim tbr As LoginResult = myEngine.Session.ClientSession.LoginStatus
+				Dim loginStatus As LoginResult = myEngine.Session.ClientSession.LoginStatus
 				' AlreadyLoggedIn returns early and leaves the window open; every other status
 				' after the engine login closes it.
-				If tbr = LoginResult.AlreadyLoggedIn Then
+				If loginStatus = LoginResult.AlreadyLoggedIn Then
 					Return
 				End If
 				Me.Close()
@@ -234,8 +233,8 @@ Partial Public Class Login_base
 				Case PlatformLoginResult.TradeEngineFound
 					Me.Text = Application.ProductName & " " & myEngine.Session.TradeServiceType
 					myEngine.Session.LoginToTradeEngine(False)
-					Dim tbr As LoginResult = myEngine.Session.ClientSession.LoginStatus
-					If tbr = LoginResult.AlreadyLoggedIn Then
+					Dim loginStatus As LoginResult = myEngine.Session.ClientSession.LoginStatus
+					If loginStatus = LoginResult.AlreadyLoggedIn Then
 						Return
 					End If
 					Me.Close()

@@ -132,8 +132,8 @@ Public Class ServerSession
             For j = aResult.GetLowerBound(0) To aResult.GetUpperBound(0)
                 Dim svc As New login.Login
                 svc.Url = myLoginURLs(j)
-                System.Diagnostics.Debug.WriteLine("Starting Hello to " & CType(svc, login.Login).Url & " - " & CType(svc, login.Login).Timeout)
-                aResult(j) = svc.BeginHello(AddressOf LogineServiceComplete, svc)
+                System.Diagnostics.Debug.WriteLine("Starting Hello to " & svc.Url & " - " & svc.Timeout)
+                aResult(j) = svc.BeginHello(AddressOf LoginServiceComplete, svc)
             Next
         Catch ex As Exception
             System.Diagnostics.Debug.WriteLine(ex.ToString)
@@ -141,12 +141,12 @@ Public Class ServerSession
 
     End Function
 
-    Private Sub LogineServiceComplete(ByVal ar As IAsyncResult)
+    Private Sub LoginServiceComplete(ByVal ar As IAsyncResult)
         Dim svc As login.Login = ar.AsyncState
         Try
-            System.Diagnostics.Debug.WriteLine("Hello to " & CType(svc, login.Login).Url & " returned " & svc.EndHello(ar))
+            System.Diagnostics.Debug.WriteLine("Hello to " & svc.Url & " returned " & svc.EndHello(ar))
         Catch ex As Exception
-            System.Diagnostics.Debug.WriteLine("Hello to " & CType(svc, login.Login).Url & " FAILED " & ex.GetType.ToString)
+            System.Diagnostics.Debug.WriteLine("Hello to " & svc.Url & " FAILED " & ex.GetType.ToString)
         End Try
 
     End Sub
@@ -161,16 +161,16 @@ Public Class ServerSession
                 svc.Timeout = 5000
                 ret = svc.Hello
                 If ret Then
-                    myLog.Log("Login Service located at " & CType(svc, login.Login).Url)
-                    CType(myLoginService, login.Login).Url = CType(svc, login.Login).Url
+                    myLog.Log("Login Service located at " & svc.Url)
+                    myLoginService.Url = svc.Url
                     Exit For
                 Else
-                    myLog.Log("Login Service Failed (after 5000ms) at " & CType(svc, login.Login).Url)
+                    myLog.Log("Login Service Failed (after 5000ms) at " & svc.Url)
                 End If
             Next
 
         Catch ex As Exception
-            myLog.Log("LoginServiceLocator failed for " & CType(svc, login.Login).Url)
+            myLog.Log("LoginServiceLocator failed for " & svc.Url)
             LogExceptionInfo(ex, "LoginServiceLocator")
         End Try
         If Not ret Then
@@ -182,16 +182,16 @@ Public Class ServerSession
                     svc.Timeout = 10000
                     ret = svc.Hello
                     If ret Then
-                        myLog.Log("Login Service located at " & CType(svc, login.Login).Url)
-                        CType(myLoginService, login.Login).Url = CType(svc, login.Login).Url
+                        myLog.Log("Login Service located at " & svc.Url)
+                        myLoginService.Url = svc.Url
                         Exit For
                     Else
-                        myLog.Log("Login Service Failed (after 10000ms) at " & CType(svc, login.Login).Url)
+                        myLog.Log("Login Service Failed (after 10000ms) at " & svc.Url)
                     End If
                 Next
 
             Catch ex As Exception
-                myLog.Log("LoginServiceLocator failed for " & CType(svc, login.Login).Url)
+                myLog.Log("LoginServiceLocator failed for " & svc.Url)
                 LogExceptionInfo(ex, "LoginServiceLocator")
             End Try
         End If
@@ -317,10 +317,10 @@ Public Class ServerSession
                     Debug.WriteLine(ex.ToString)
                     mySession = tService.Login(myLoginReply.UserID, myLoginReply.Password)
                 End Try
-            Catch sex As Exception
+            Catch loginEx As Exception
                 MsgBox("Unable to connect to Server, probably due to network congestion. Please retry later.", MsgBoxStyle.OkOnly, "Login Failed")
-                Debug.WriteLine("SessCreate failed:" & tService.Url & "/" & sex.ToString)
-                LogExceptionInfo(sex, "No comment")
+                Debug.WriteLine("SessCreate failed:" & tService.Url & "/" & loginEx.ToString)
+                LogExceptionInfo(loginEx, "No comment")
                 Exit Sub
             End Try
             mySessionHeader = New trade.ClientSoapHeader

@@ -192,7 +192,7 @@ Partial Public Class TradeClientConsole_base
     End Sub
 
 
-#Region " Tab Control Hanlding "
+#Region " Tab Control Handling "
 
     Private Sub myTabs_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles myTabs.SelectedIndexChanged
 
@@ -220,7 +220,7 @@ Partial Public Class TradeClientConsole_base
 
 #End Region
 
-#Region " utility to stuff Obj into grid cell "
+#Region " Agent Commission Tab "
     ''' <summary>
     ''' Builds a two-level outline: each commission summary is a collapsed node row, followed, when
     ''' it has details, by a caption row and one row per detail. Example: with two summaries, the
@@ -355,15 +355,15 @@ Partial Public Class TradeClientConsole_base
 
                 OrderGrid.Cursor = Cursors.WaitCursor
                 Dim args() As Object
-                Dim xTrade As Order
+                Dim clickedOrder As Order
                 Try
                     ' The row's Order object is read from the cOrderObject column; the log line
                     ' also records the current buy/sell pips for that currency.
-                    xTrade = CType(OrderGrid.GetData(OrderGrid.Row, "cOrderObject"), Order)
-                    Main.myLog.Log("order Exit Clicked @" & OrderProfitLogStr(xTrade) & " - " & myEngine_Base.FXQuotes.BuyPips(xTrade.CCY).ToString & "/" & myEngine_Base.FXQuotes.SellPips(xTrade.CCY).ToString)
+                    clickedOrder = CType(OrderGrid.GetData(OrderGrid.Row, "cOrderObject"), Order)
+                    Main.myLog.Log("order Exit Clicked @" & OrderProfitLogStr(clickedOrder) & " - " & myEngine_Base.FXQuotes.BuyPips(clickedOrder.CCY).ToString & "/" & myEngine_Base.FXQuotes.SellPips(clickedOrder.CCY).ToString)
                     ' A close is refused while the order's quote is marked invalid; the Finally
                     ' still restores the cursor on this early exit.
-                    If Not xTrade.QuoteIsValid Then
+                    If Not clickedOrder.QuoteIsValid Then
                         MsgBox("The current market information is unreliable and we are therefore unable to close this trade.", , "Market information unreliable")
                         Exit Sub
                     End If
@@ -377,8 +377,8 @@ Partial Public Class TradeClientConsole_base
 
                 Try
                     ReDim args(1)
-                    args(0) = xTrade.OrderID
-                    args(1) = xTrade.CurrentPips
+                    args(0) = clickedOrder.OrderID
+                    args(1) = clickedOrder.CurrentPips
                     ' The close request is queued through BeginInvoke with the order ID and
                     ' current pips, so it runs after this click handler returns rather than inside
                     ' it.
@@ -407,7 +407,7 @@ Partial Public Class TradeClientConsole_base
 
     End Sub
 
-#Region " TickerTape Handling "
+#Region " Order Change Delegates "
 
     ''' <summary>
     ''' Delegate type used to queue the engine's close request from the order grid click.

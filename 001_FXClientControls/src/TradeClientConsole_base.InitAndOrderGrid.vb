@@ -180,9 +180,9 @@ Partial Public Class TradeClientConsole_base
       Dim rowNo As Integer = row.Index
       OrderGrid.SetData(rowNo, "cOrderObject", newOrder)
       UpdateOrderGridRow(rowNo, True)
-    Catch ex4 As Exception
-      Debug.WriteLine(ex4.ToString)
-      myEngine_Base.LogException(ex4, "AddOrderToGrid")
+    Catch ex As Exception
+      Debug.WriteLine(ex.ToString)
+      myEngine_Base.LogException(ex, "AddOrderToGrid")
     End Try
   End Sub
 
@@ -198,9 +198,9 @@ Partial Public Class TradeClientConsole_base
       For Ctr As Integer = 1 To OrderGrid.Rows.Count - 1
         UpdateOrderGridRow(Ctr, False)
       Next
-    Catch ex4 As Exception
-      Debug.WriteLine(ex4.ToString)
-      myEngine_Base.LogException(ex4, "RefreshOrderGridERR: ")
+    Catch ex As Exception
+      Debug.WriteLine(ex.ToString)
+      myEngine_Base.LogException(ex, "RefreshOrderGridERR: ")
       'Do nothing
     Finally
       OrderGrid.ResumeLayout(True)
@@ -219,9 +219,9 @@ Partial Public Class TradeClientConsole_base
       Else
         Exit Sub
       End If
-    Catch ex4 As Exception
-      Debug.WriteLine(ex4.ToString)
-      myEngine_Base.LogException(ex4, "RefreshOrderList " & rowNo.ToString)
+    Catch ex As Exception
+      Debug.WriteLine(ex.ToString)
+      myEngine_Base.LogException(ex, "RefreshOrderList " & rowNo.ToString)
       Exit Sub
     End Try
 
@@ -321,18 +321,18 @@ Partial Public Class TradeClientConsole_base
     OrderGrid.SuspendLayout()
     Try
       ResetOrderGrid()
-      Dim SortedList As New OrderCollection
+      Dim openOrders As OrderCollection
       ' The engine's collection is read while its lock is held.
       SyncLock myEngine_Base.CurrentOpenOrders
-        SortedList = myEngine_Base.CurrentOpenOrders
+        openOrders = myEngine_Base.CurrentOpenOrders
 
-        For Each order As DictionaryEntry In SortedList
+        For Each order As DictionaryEntry In openOrders
           AddOrderToGrid(CType(order.Value, Order))
         Next
       End SyncLock
-    Catch ex4 As Exception
-      Debug.WriteLine(ex4.ToString)
-      myEngine_Base.LogException(ex4, "No comment")
+    Catch ex As Exception
+      Debug.WriteLine(ex.ToString)
+      myEngine_Base.LogException(ex, "No comment")
     Finally
       'Only show open orders and sort on the ID colum to ensure that orders stay where they are put and do not hop around the grid.
       OrderGrid.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, OrderGrid.Cols("cID").Index)
@@ -459,11 +459,11 @@ Partial Public Class TradeClientConsole_base
       ' True means the edit is refused. Accepted values have already been written to the Order,
       ' and the grid shows them on the next row update.
       e.Cancel = Not cancel
-    Catch ex4 As Exception
-      MsgBox(ex4.Message, vbOKOnly, "Error")
-      Debug.WriteLine(ex4.ToString)
+    Catch ex As Exception
+      MsgBox(ex.Message, vbOKOnly, "Error")
+      Debug.WriteLine(ex.ToString)
       e.Cancel = True
-      myEngine_Base.LogException(ex4, "CancelEdit")
+      myEngine_Base.LogException(ex, "CancelEdit")
     Finally
       Debug.WriteLine("e.Cancel = " & e.Cancel)
     End Try
@@ -493,9 +493,9 @@ Partial Public Class TradeClientConsole_base
             ' Exit Sub still passes through the outer Finally, which restores the cursor.
             Exit Sub
           End If
-        Catch ex4 As Exception
-          Debug.WriteLine(ex4.ToString)
-          myEngine_Base.LogException(ex4, "No comment")
+        Catch ex As Exception
+          Debug.WriteLine(ex.ToString)
+          myEngine_Base.LogException(ex, "No comment")
           OrderGrid.Cursor = Cursors.Default
           Exit Sub
         End Try
@@ -508,10 +508,10 @@ Partial Public Class TradeClientConsole_base
           ' arguments. The handler returns without waiting, and the result comes back through the
           ' engine's trade-closed event.
           Me.BeginInvoke(myEngine_Base.RequestTradeClose, arguments)
-        Catch ex4 As Exception
+        Catch ex As Exception
           'Trap any error so the rest of the function is still run
-          Debug.WriteLine(ex4.ToString)
-          myEngine_Base.LogException(ex4, "No comment")
+          Debug.WriteLine(ex.ToString)
+          myEngine_Base.LogException(ex, "No comment")
         End Try
       Else
         'Nothing to do if user clicks on any other column
@@ -519,9 +519,9 @@ Partial Public Class TradeClientConsole_base
       ' Selection is moved to cell (1,1) after every double-click, whether or not a close was
       ' requested.
       OrderGrid.Select(1, 1, False)
-    Catch ex4 As Exception
-      Debug.WriteLine(ex4.ToString)
-      myEngine_Base.LogException(ex4, "No comment")
+    Catch ex As Exception
+      Debug.WriteLine(ex.ToString)
+      myEngine_Base.LogException(ex, "No comment")
     Finally
       OrderGrid.Cursor = Cursors.Default
     End Try

@@ -39,7 +39,7 @@ Public Class TradeClientEngine
   Public Event OnOrderExitChanged(ByVal sender As Object, ByVal e As OrderExitChangeEventArgs)
 #End Region
 
-  Private myQuoteCatcTimer As Threading.Timer
+  Private myQuoteCatchTimer As Threading.Timer
   Private myPollerThread As Threading.Thread
   ''' <summary>
   ''' Local time (Now) of the last quote synced in a polling cycle.
@@ -193,11 +193,9 @@ Public Class TradeClientEngine
   ''' </summary>
   Private Sub RefreshServerMessages()
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
-    Dim starttime As DateTime
 
     Try
       DebugThreadID("RefreshServerMessages")
-      starttime = DateTime.UtcNow
       ' SyncLock on Nothing throws, so the first fetch assigns without a lock.
       If myServerMessages Is Nothing Then
         myServerMessages = ws.GetServerMessages(Session.Account.AccountID, Session.Account.WhiteLabelID)
@@ -225,10 +223,8 @@ Public Class TradeClientEngine
   ''' </summary>
   Private Sub RefreshClosedOrders()
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
-    Dim starttime As DateTime
     Try
       DebugThreadID("RefreshClosedOrders")
-      starttime = DateTime.UtcNow
       If myServerClosedOrders Is Nothing = False Then
         SyncLock myServerClosedOrders
           myServerClosedOrders = ws.GetAllClosedOrders(mySession.Account.AccountID)
@@ -256,11 +252,9 @@ Public Class TradeClientEngine
   ''' </summary>
   Private Sub RefreshOpenOrders()
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
-    Dim starttime As DateTime
 
     Try
       DebugThreadID("Engine:RefreshOpenOrders ")
-      starttime = DateTime.UtcNow
       ' If the call fails, the throw comes before Clear, so both the array and the collection
       ' keep their previous contents.
       myServerOpenOrders = ws.GetAllOpenOrders(mySession.Account.AccountID)
@@ -317,7 +311,7 @@ Public Class TradeClientEngine
           ' Expiry is kept in UTC locally and in the event.
           currentOrder.Expire = result.Expire.ToUniversalTime()
           Dim e As New OrderExpiryChangeEventArgs
-          e.NewExpriy = result.Expire.ToUniversalTime
+          e.NewExpiry = result.Expire.ToUniversalTime
           e.OrderID = orderID
           RaiseEvent OnOrderExpiryChange(Me, e)
         End If
@@ -452,7 +446,7 @@ Public Class TradeClientEngine
   ''' failures or when StopPoller aborts the thread.
   ''' </summary>
   Private Sub ServerPoller()
-    Dim tradeID As Integer
+    Dim quoteNo As Integer
     ' One proxy with a 5000 ms timeout is reused for every GetStatus call on this thread.
     Dim ws As TradeService = Session.TradeServiceProxy(5000)
     Dim errCounter As Integer
@@ -484,8 +478,8 @@ Public Class TradeClientEngine
           SyncLock FXQuotes
             ' GetUpperBound(0) is -1 for an empty list, so no quote is touched, yet
             ' OnQuoteUpdate still fires.
-            For tradeID = 0 To ccylist.GetUpperBound(0)
-               FXQuotes.Quote(ccylist(tradeID).CCY).SyncWithWebQuote(ccylist(tradeID))
+            For quoteNo = 0 To ccylist.GetUpperBound(0)
+               FXQuotes.Quote(ccylist(quoteNo).CCY).SyncWithWebQuote(ccylist(quoteNo))
                myLastQuoteUpdate = Now
             Next
           End SyncLock
