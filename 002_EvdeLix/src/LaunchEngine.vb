@@ -17,8 +17,8 @@ Public Class LaunchEngine
             Return myLaunchConfig
         End Get
     End Property
-    Public Sub StartDownloader(ByVal als As LauncherConfig)
-        myLaunchConfig = als
+    Public Sub StartDownloader(ByVal launchConfig As LauncherConfig)
+        myLaunchConfig = launchConfig
         If myDownThread Is Nothing Then
             myDownThread = New Thread(AddressOf DownloadUpdate)
         Else
@@ -149,9 +149,9 @@ Public Class LaunchEngine
     End Function
     Function DownloadDirCleaned() As Boolean
         Try
-            Dim diD As New DirectoryInfo(myLaunchConfig.DownloadDir)
-            For Each fiD As FileInfo In diD.GetFiles
-                fiD.Delete()
+            Dim downloadDir As New DirectoryInfo(myLaunchConfig.DownloadDir)
+            For Each downloadedFile As FileInfo In downloadDir.GetFiles
+                downloadedFile.Delete()
             Next
             Return True
         Catch ex As Exception
@@ -160,18 +160,18 @@ Public Class LaunchEngine
         End Try
     End Function
     Public Shared Sub SyncUpdates(ByVal lConfig As LauncherConfig)
-        Dim mo As FileInfo
+        Dim updateFile As FileInfo
         Try
             If lConfig.Phase = UpdatePhase.UpdateCompleted Then
                 Dim filesToMove As FileInfo()
                 filesToMove = New DirectoryInfo(lConfig.DownloadDir).GetFiles
-                For Each mo In filesToMove
+                For Each updateFile In filesToMove
                     Dim dFileName As String
-                    dFileName = lConfig.AppPath & "\" & mo.Name
+                    dFileName = lConfig.AppPath & "\" & updateFile.Name
                     If File.Exists(dFileName) Then
                         File.Delete(dFileName)
                     End If
-                    mo.MoveTo(lConfig.AppPath & "\" & mo.Name)
+                    updateFile.MoveTo(lConfig.AppPath & "\" & updateFile.Name)
                 Next
                 lConfig.CurrentVersion = lConfig.UpdateVersion
             Else
