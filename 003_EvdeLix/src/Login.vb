@@ -157,9 +157,7 @@ Public Class Login
                     ' again.
                     If MsgBox("Unable to reach authentication server. Retry?", MsgBoxStyle.YesNo, "Authentication server timeout") = MsgBoxResult.Yes Then
 
-                        Dim RetrySuccess As Boolean = myEngine.Session.LoginServiceLocated()
-
-                        If RetrySuccess = True Then
+                        If myEngine.Session.LoginServiceLocated() Then
                             RetryLogin()
                         Else
                             ' The form stays open after this message, so the user can press Login
@@ -205,19 +203,19 @@ Public Class Login
     Private Sub btnLogin_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLogin.MouseEnter
         ' Hover colour; the MouseLeave handlers restore the designer's base colour of 231, 241,
         ' 229.
-        btnLogin.BackColor = System.Drawing.Color.FromArgb(CType(168, Byte), CType(199, Byte), CType(150, Byte))
+        btnLogin.BackColor = System.Drawing.Color.FromArgb(168, 199, 150)
     End Sub
 
     Private Sub btnLogin_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLogin.MouseLeave
-        btnLogin.BackColor = System.Drawing.Color.FromArgb(CType(231, Byte), CType(241, Byte), CType(229, Byte))
+        btnLogin.BackColor = System.Drawing.Color.FromArgb(231, 241, 229)
     End Sub
 
     Private Sub btnCancel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.MouseEnter
-        btnCancel.BackColor = System.Drawing.Color.FromArgb(CType(168, Byte), CType(199, Byte), CType(150, Byte))
+        btnCancel.BackColor = System.Drawing.Color.FromArgb(168, 199, 150)
     End Sub
 
     Private Sub btnCancel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.MouseLeave
-        btnCancel.BackColor = System.Drawing.Color.FromArgb(CType(231, Byte), CType(241, Byte), CType(229, Byte))
+        btnCancel.BackColor = System.Drawing.Color.FromArgb(231, 241, 229)
     End Sub
 
     Private Sub ctlLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ctlLink.LinkClicked

@@ -35,13 +35,10 @@ Module Main
         ' domain's event.
         currAppDomain = AppDomain.CurrentDomain
 
-        ' load configuration...
-        Dim configReader As New System.Configuration.AppSettingsReader()
-
         ' The brace tokens are left unexpanded here for the logger to fill in, so output goes to a
         ' dated file under Logs in the current directory.
-        Dim logFileToPathToString As String = System.Environment.CurrentDirectory & "\Logs\{yyyy}{mm}{dd}" & Application.ProductName & "_{category}"
-        myLog = NSpring.Logging.Logger.CreateFileLogger(logFileToPathToString & ".log")
+        Dim logFilePath As String = System.Environment.CurrentDirectory & "\Logs\{yyyy}{mm}{dd}" & Application.ProductName & "_{category}"
+        myLog = NSpring.Logging.Logger.CreateFileLogger(logFilePath & ".log")
         myLog.IsBufferingEnabled = False
         myLog.Open()
         If cmdArgs.Length > 0 Then

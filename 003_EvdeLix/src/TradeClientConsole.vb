@@ -18,7 +18,7 @@ Partial Public Class TradeClientConsole
   Private myIsOnlineLock As New ReaderWriterLock
   Private myInHelpmode As Boolean = False
   Private myTradeControls As New Collection
-  Private myIWhantMyOrdersRefreshed As Boolean = False
+  Private myIWantMyOrdersRefreshed As Boolean = False
   Private Const myServerStatusPollerSleep As Integer = 1000 ' ms
 
   Private myEngine As TradeClientEngine
@@ -364,12 +364,12 @@ Partial Public Class TradeClientConsole
     OrderGrid.SuspendLayout()
     Try
       ResetOrderGrid()
-      Dim newList As New FXClientControls.OrderCollection
+      Dim openOrders As FXClientControls.OrderCollection
       ' The engine's open-order collection is read under its own lock. Each entry is a key/value
       ' pair whose Value is the Order added to the grid.
       SyncLock myEngine.CurrentOpenOrders
-        newList = myEngine.CurrentOpenOrders
-        For Each order As DictionaryEntry In newList
+        openOrders = myEngine.CurrentOpenOrders
+        For Each order As DictionaryEntry In openOrders
           AddOrderToGrid(DirectCast(order.Value, FXClientControls.Order))
         Next
       End SyncLock
@@ -595,7 +595,7 @@ Partial Public Class TradeClientConsole
     Catch ex As Exception
       myEngine.LogException(ex, "OrderGrid_AfterEdit")
     Finally
-      myIWhantMyOrdersRefreshed = True ' allow me to refresh an update
+      myIWantMyOrdersRefreshed = True ' allow me to refresh an update
       OrderGrid.Select(1, 1, False)
     End Try
   End Sub
@@ -629,7 +629,7 @@ Partial Public Class TradeClientConsole
     Catch ex As Exception
       myEngine.LogException(ex, "OrderGridKeyUp")
     Finally
-      myIWhantMyOrdersRefreshed = True ' allow me to refresh an update
+      myIWantMyOrdersRefreshed = True ' allow me to refresh an update
       OrderGrid.Select(1, 1, False)
     End Try
   End Sub
@@ -753,7 +753,7 @@ Partial Public Class TradeClientConsole
       CCYTrader3.Enabled = True
       CCYTrader4.Enabled = True
       OrderGrid.Enabled = True
-      myIWhantMyOrdersRefreshed = True ' allow me to refresh an update
+      myIWantMyOrdersRefreshed = True ' allow me to refresh an update
       myEngine.Session.IsOnline = True
       myEngine.StartPoller()
     Catch ex As Exception
@@ -774,7 +774,7 @@ Partial Public Class TradeClientConsole
     myTabs.Focus()
   End Sub
 
-  Private Sub btnFundAcc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMainBottomRight.Click
+  Private Sub btnChangePassword_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMainBottomRight.Click
     ' Prompts twice for a new password. An empty first entry, which is also what InputBox
     ' returns on Cancel, aborts; a mismatch shows a message without calling the server.
     Try
@@ -805,7 +805,7 @@ Partial Public Class TradeClientConsole
 
 #End Region
 
-#Region " refresh passing 10 sec "
+#Region " Closed Order Grid "
 
   Private Sub RefreshClosedOrderGrid()
     ' Rebuilds the closed-trades grid from the engine's ClosedOrders array. The Exit Sub on
